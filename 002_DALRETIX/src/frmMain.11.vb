@@ -4,7 +4,7 @@ Partial Public Class frmMain
 #Region "Information"
 #Region "Debug keep"
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         'test initial writing in the ME.ini file
         'First modulename then slot1 detail in the ini
         MsgBox("ISESPRPv2 in : " & IniGetMenuSlotGivenModule("ISESPRPv2"))
@@ -13,7 +13,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         'Test ini class
         Dim str As String = "'"
         Dim i As Integer = 0
@@ -39,20 +39,20 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         CheckLoaderUpdate()
 
     End Sub
 
-    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         ' A fixed sample with a /Designer switch.
         MsgBox(ReturnWithoutParameter("Executable.exe /Designer"))
 
     End Sub
 
 
-    Private Sub btnSetUpTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSetUpTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSetUpTest.Click
         ' Only the tags "[A01]" to "[A12]" do anything; any other value of cIsInSetUpMode falls
         ' through silently. Each case must pass the LocA info that matches its tag, or the wrong
         ' slot is set up and launched.

@@ -7,7 +7,7 @@ Partial Public Class frmMain
     ''' Update button handler: lists the module downloads available at the customer's update
     ''' address.
     ''' </summary>
-    Private Sub btnGetModuleUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnGetModuleUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetModuleUpdates.Click
         GetModuleDownloads(Helpers.CustomerUpdatesUrl)
     End Sub
 End Class

@@ -8,7 +8,7 @@ Partial Public Class frmMain
     ''' Click handler for tile A01. The Click handlers for A02 to A08 repeat this body with their
     ''' own key and info, so a change here must be repeated in each of them.
     ''' </summary>
-    Private Sub pbA01_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA01_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA01.Click
 
         ' In setup mode a click never launches a program. It stores the tile key in cIsInSetUpMode
         ' and opens that tile's configuration.
@@ -58,7 +58,7 @@ Partial Public Class frmMain
     ''' Shows the description and the highlight image (_p01_value) for tile A01. In setup mode,
     ''' hovering changes nothing.
     ''' </summary>
-    Private Sub pbA01_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA01_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA01.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -100,7 +100,7 @@ Partial Public Class frmMain
     ''' labels were not hidden here, the last tile's text would stay visible after the mouse moves
     ''' off it.
     ''' </summary>
-    Private Sub pbA01_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA01_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA01.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -129,7 +129,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A02 and LocA02Info.
     ''' </summary>
-    Private Sub pbA02_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA02_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA02.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A02]"
@@ -158,7 +158,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A02.
     ''' </summary>
-    Private Sub pbA02_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA02_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA02.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -189,7 +189,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A02.
     ''' </summary>
-    Private Sub pbA02_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA02_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA02.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -219,7 +219,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A03 and LocA03Info.
     ''' </summary>
-    Private Sub pbA03_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA03_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA03.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A03]"
@@ -248,7 +248,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A03.
     ''' </summary>
-    Private Sub pbA03_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA03_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA03.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -279,7 +279,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A03.
     ''' </summary>
-    Private Sub pbA03_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA03_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA03.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -306,7 +306,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A04 and LocA04Info.
     ''' </summary>
-    Private Sub pbA04_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA04_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA04.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A04]"
@@ -335,7 +335,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A04.
     ''' </summary>
-    Private Sub pbA04_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA04_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA04.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -366,7 +366,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A04.
     ''' </summary>
-    Private Sub pbA04_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA04_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA04.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -393,7 +393,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A05 and LocA05Info.
     ''' </summary>
-    Private Sub pbA05_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA05_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA05.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A05]"
@@ -422,7 +422,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A05.
     ''' </summary>
-    Private Sub pbA05_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA05_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA05.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -453,7 +453,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A05.
     ''' </summary>
-    Private Sub pbA05_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA05_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA05.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -480,7 +480,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A06 and LocA06Info.
     ''' </summary>
-    Private Sub pbA06_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA06_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA06.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A06]"
@@ -509,7 +509,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A06.
     ''' </summary>
-    Private Sub pbA06_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA06_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA06.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -540,7 +540,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A06.
     ''' </summary>
-    Private Sub pbA06_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA06_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA06.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -567,7 +567,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A07 and LocA07Info.
     ''' </summary>
-    Private Sub pbA07_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA07_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA07.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A07]"
@@ -596,7 +596,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseEnter, for tile A07.
     ''' </summary>
-    Private Sub pbA07_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA07_MouseEnter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA07.MouseEnter
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -627,7 +627,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_MouseLeave, for tile A07.
     ''' </summary>
-    Private Sub pbA07_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA07_MouseLeave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA07.MouseLeave
 
         If Helpers.lIsInSetUpMode = True Then
             Exit Sub
@@ -654,7 +654,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Same steps as pbA01_Click, for tile A08 and LocA08Info.
     ''' </summary>
-    Private Sub pbA08_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub pbA08_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles pbA08.Click
 
         If Helpers.lIsInSetUpMode = True Then
             Helpers.cIsInSetUpMode = "[A08]"

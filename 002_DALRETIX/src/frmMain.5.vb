@@ -18,7 +18,7 @@ Partial Public Class frmMain
 
 #Region "A08"
 
-    Private Sub pbA08_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbA08_MouseEnter(sender As Object, e As EventArgs) Handles pbA08.MouseEnter
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -63,7 +63,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA08_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbA08_MouseLeave(sender As Object, e As EventArgs) Handles pbA08.MouseLeave
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -101,7 +101,7 @@ Partial Public Class frmMain
 
 #Region "A09"
 
-    Private Sub pbA09_Click(sender As Object, e As EventArgs)
+    Private Sub pbA09_Click(sender As Object, e As EventArgs) Handles pbA09.Click
 
         ' In set up mode a click never launches the module. It records the module's section tag
         ' and fills the set up panel with this module's settings.
@@ -151,7 +151,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA09_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbA09_MouseEnter(sender As Object, e As EventArgs) Handles pbA09.MouseEnter
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -190,7 +190,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA09_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbA09_MouseLeave(sender As Object, e As EventArgs) Handles pbA09.MouseLeave
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -228,7 +228,7 @@ Partial Public Class frmMain
 
 #Region "A10"
 
-    Private Sub pbA10_Click(sender As Object, e As EventArgs)
+    Private Sub pbA10_Click(sender As Object, e As EventArgs) Handles pbA10.Click
 
         If lIsInSetUpMode Then
             cIsInSetUpMode = "[A10]"
@@ -269,7 +269,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA10_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbA10_MouseEnter(sender As Object, e As EventArgs) Handles pbA10.MouseEnter
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -308,7 +308,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA10_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbA10_MouseLeave(sender As Object, e As EventArgs) Handles pbA10.MouseLeave
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -346,7 +346,7 @@ Partial Public Class frmMain
 
 #Region "A11"
 
-    Private Sub pbA11_Click(sender As Object, e As EventArgs)
+    Private Sub pbA11_Click(sender As Object, e As EventArgs) Handles pbA11.Click
 
         If lIsInSetUpMode Then
             cIsInSetUpMode = "[A11]"
@@ -387,7 +387,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA11_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbA11_MouseEnter(sender As Object, e As EventArgs) Handles pbA11.MouseEnter
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -426,7 +426,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA11_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbA11_MouseLeave(sender As Object, e As EventArgs) Handles pbA11.MouseLeave
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -464,7 +464,7 @@ Partial Public Class frmMain
 
 #Region "A12"
 
-    Private Sub pbA12_Click(sender As Object, e As EventArgs)
+    Private Sub pbA12_Click(sender As Object, e As EventArgs) Handles pbA12.Click
 
         If lIsInSetUpMode Then
             cIsInSetUpMode = "[A12]"
@@ -505,7 +505,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA12_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbA12_MouseEnter(sender As Object, e As EventArgs) Handles pbA12.MouseEnter
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -544,7 +544,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbA12_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbA12_MouseLeave(sender As Object, e As EventArgs) Handles pbA12.MouseLeave
 
         'exit if in set up mode
         If lIsInSetUpMode Then Exit Sub
@@ -586,7 +586,7 @@ Partial Public Class frmMain
     ''' Opens the company website. With UseShellExecute the URL is handed to the shell, which opens
     ''' it in the default browser, so no executable path is needed here.
     ''' </summary>
-    Private Sub pbCompany_Click(sender As Object, e As EventArgs)
+    Private Sub pbCompany_Click(sender As Object, e As EventArgs) Handles pbCompany.Click
 
         DisablePictures()
 
@@ -616,7 +616,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbCompany_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbCompany_MouseEnter(sender As Object, e As EventArgs) Handles pbCompany.MouseEnter
 
         'change background of icon
         If LocBt00.cStatus = "active" Then
@@ -651,7 +651,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbCompany_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbCompany_MouseLeave(sender As Object, e As EventArgs) Handles pbCompany.MouseLeave
 
         'change background of button
         If LocBt00.cStatus = "active" Then
@@ -690,7 +690,7 @@ Partial Public Class frmMain
 
 #Region "pbM01"
 
-    Private Sub pbM01_Click(sender As Object, e As EventArgs)
+    Private Sub pbM01_Click(sender As Object, e As EventArgs) Handles pbM01.Click
 
         If LocBt01.cStatus = "active" Then
 
@@ -825,7 +825,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbM01_MouseEnter(sender As Object, e As EventArgs)
+    Private Sub pbM01_MouseEnter(sender As Object, e As EventArgs) Handles pbM01.MouseEnter
 
         'change background of icon
         If LocBt01.cStatus = "active" Then
@@ -860,7 +860,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub pbM01_MouseLeave(sender As Object, e As EventArgs)
+    Private Sub pbM01_MouseLeave(sender As Object, e As EventArgs) Handles pbM01.MouseLeave
 
         'change background of button
         If LocBt01.cStatus = "active" Then
@@ -902,7 +902,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The activation panel opens only while this button's status is exactly "active".
     ''' </summary>
-    Private Sub pbM02_Click(sender As Object, e As EventArgs)
+    Private Sub pbM02_Click(sender As Object, e As EventArgs) Handles pbM02.Click
         ' ***************************************************************************************
         ' Will initiate Activation Serial Panel
         ' ***************************************************************************************

@@ -12,7 +12,7 @@ Partial Public Class frmMain
     ''' <summary>
     ''' On hover, an active icon shows cPictI and an inactive one keeps cPictN.
     ''' </summary>
-    Private Sub pbM02_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM02_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM02.MouseEnter
         'Top tabs 1
         If LocBt02.cStatus = "active" Then
             ' Embedded images are looked up by the manifest name "DALRETIX." plus the file name. Other
@@ -41,7 +41,7 @@ Partial Public Class frmMain
     ''' On leave, an active icon goes to cPictH and an inactive one to cPictN. cPictH, not cPictN,
     ''' is therefore the resting image of an active icon.
     ''' </summary>
-    Private Sub pbM02_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM02_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM02.MouseLeave
         'Top tab
         If LocBt02.cStatus = "active" Then
             If LocBt02.lIsEmbedded Then
@@ -65,7 +65,7 @@ Partial Public Class frmMain
         Application.DoEvents()
     End Sub
     'Mouse icon
-    Private Sub pbM03_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM03_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM03.Click
         ' An inactive icon ignores clicks, and so does a click made while already in setup mode.
         ' The guidance message therefore appears only on entering setup mode.
         If LocBt03.cStatus = "active" Then
@@ -105,7 +105,7 @@ Partial Public Class frmMain
             SetDalretixFolderTooltips()
         End If
     End Sub
-    Private Sub pbM03_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM03_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM03.MouseEnter
         'Top tabs
         If LocBt03.cStatus = "active" Then
             If LocBt03.lIsEmbedded Then
@@ -128,7 +128,7 @@ Partial Public Class frmMain
         'Top tabs 2
         Application.DoEvents()
     End Sub
-    Private Sub pbM03_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM03_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM03.MouseLeave
         'Top tab
         If LocBt03.cStatus = "active" Then
             If LocBt03.lIsEmbedded Then
@@ -156,12 +156,12 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The proxy screen opens only while this icon is active.
     ''' </summary>
-    Private Sub pbM04_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM04_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM04.Click
         If LocBt04.cStatus = "active" Then
             ShowProxy()
         End If
     End Sub
-    Private Sub pbM04_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM04_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM04.MouseEnter
         'Top tabs
         If LocBt04.cStatus = "active" Then
             If LocBt04.lIsEmbedded Then
@@ -184,7 +184,7 @@ Partial Public Class frmMain
         'Top tabs 2
         Application.DoEvents()
     End Sub
-    Private Sub pbM04_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM04_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM04.MouseLeave
         'Top tab
         If LocBt04.cStatus = "active" Then
             If LocBt04.lIsEmbedded Then
@@ -213,12 +213,12 @@ Partial Public Class frmMain
     ''' <summary>
     ''' The diagnostics screen opens only while this icon is active.
     ''' </summary>
-    Private Sub pbM05_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM05_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM05.Click
         If LocBt05.cStatus = "active" Then
             ShowInvestigate()
         End If
     End Sub
-    Private Sub pbM05_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM05_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM05.MouseEnter
         'Top tabs
         If LocBt05.cStatus = "active" Then
             If LocBt05.lIsEmbedded Then
@@ -241,7 +241,7 @@ Partial Public Class frmMain
         'Top tabs 2
         Application.DoEvents()
     End Sub
-    Private Sub pbM05_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM05_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM05.MouseLeave
         'Top tab
         If LocBt05.cStatus = "active" Then
             If LocBt05.lIsEmbedded Then
@@ -271,7 +271,7 @@ Partial Public Class frmMain
     ''' Opens a support e-mail with a subject and body that name the customer and the time. It does
     ''' nothing unless the icon is active.
     ''' </summary>
-    Private Sub pbM06_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM06_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM06.Click
         If LocBt06.cStatus = "active" Then
             Dim nowstring As String = ""
             ' "hh" is the 12-hour clock with no AM/PM marker, so 01:30 and 13:30 both appear as
@@ -286,7 +286,7 @@ Partial Public Class frmMain
             OpenEmail(ccToList, ccSubject, ccBody)
         End If
     End Sub
-    Private Sub pbM06_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM06_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM06.MouseEnter
         'Top tabs
         If LocBt06.cStatus = "active" Then
             If LocBt06.lIsEmbedded Then
@@ -309,7 +309,7 @@ Partial Public Class frmMain
         'Top tabs 2
         Application.DoEvents()
     End Sub
-    Private Sub pbM06_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM06_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM06.MouseLeave
         'Top tab
         If LocBt06.cStatus = "active" Then
             If LocBt06.lIsEmbedded Then
@@ -339,7 +339,7 @@ Partial Public Class frmMain
     ''' Opens the help document if it is present, otherwise the quick start program. It does nothing
     ''' unless the icon is active.
     ''' </summary>
-    Private Sub pbM07_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM07_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM07.Click
         'Query
         If LocBt07.cStatus = "active" Then
             Dim ccDocumentation As String = ""
@@ -367,7 +367,7 @@ Partial Public Class frmMain
             End If
         End If
     End Sub
-    Private Sub pbM07_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM07_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM07.MouseEnter
         'Top tabs
         If LocBt07.cStatus = "active" Then
             If LocBt07.lIsEmbedded Then
@@ -390,7 +390,7 @@ Partial Public Class frmMain
         'Top tabs 2
         Application.DoEvents()
     End Sub
-    Private Sub pbM07_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub pbM07_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM07.MouseLeave
         'Top tab
         If LocBt07.cStatus = "active" Then
             If LocBt07.lIsEmbedded Then
