@@ -16,6 +16,12 @@ Partial Public Class frmMain
     Private Sub frmMain_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim cPrefix As String = ""
 
+        'Panels and texts show only when asked for
+        pSetup.Visible = False
+        lblText.Visible = False
+        lblNotInstalled.Visible = False
+        Panel1.Visible = lDebugMode
+
         'Folders
         cDataFolder = GetDataStoragePath(cLoaderFolderPart)
         ChkCreateFolder(cDataFolder & "\" & cDownloadFolder)
@@ -68,7 +74,7 @@ Partial Public Class frmMain
     ''' The company button and the seven top buttons, with pictures that ship in the program.
     ''' </summary>
     Private Sub SetupButtons()
-        LocBt00 = NewButton("Company", LocCusInfo.Provider, LocCusInfo.pictn, LocCusInfo.picth, LocCusInfo.picti)
+        LocBt00 = NewButton(LocCusInfo.Provider, LocCusInfo.pUrl, LocCusInfo.pictn, LocCusInfo.picth, LocCusInfo.picti)
         LocBt01 = NewButton("Update", "Check for updates", "bM01_N.jpg", "bM01_H.jpg", "bM01_I.jpg")
         LocBt02 = NewButton("Activation", "Activate the loader", "bM02_N.jpg", "bM02_H.jpg", "bM02_I.jpg")
         LocBt03 = NewButton("Setup", "Set up the module folders", "bM03_N.jpg", "bM03_H.jpg", "bM03_I.jpg")
@@ -160,7 +166,7 @@ Partial Public Class frmMain
     ''' One menu slot of the ini; each part (_app.._tg5) is stored as code|datetime|value.
     ''' </summary>
     Private Function ReadLocalMenu(ByVal cSection As String) As ModuleInfo
-        Dim ccInfo As ModuleInfo
+        Dim ccInfo As ModuleInfo = Nothing
         Dim cProcess As String
 
         ccInfo.cSection = cSection
@@ -315,7 +321,7 @@ Partial Public Class frmMain
         Dim n As Integer
         For n = 0 To ListOfPosts.Count - 1
             Dim objPost As RSSDownloadModules = CType(ListOfPosts(n), RSSDownloadModules)
-            Dim m As DownloadModules
+            Dim m As DownloadModules = Nothing
             m.cModule = objPost.iModule
             m.cPubdate = objPost.iPubDate
             m.caStatus = objPost.iaStatus
