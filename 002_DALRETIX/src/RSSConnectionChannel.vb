@@ -81,6 +81,8 @@ skipIt:
 
             xmlDoc.Load(xmlStream)
 
+            response.Close()
+
             nodes = xmlDoc.SelectNodes(node)
         Catch ex As Exception
 

@@ -199,7 +199,6 @@ Public Class frmDownload
                 req.Timeout = iTimeOut
                 req.KeepAlive = True
                 req.ProtocolVersion = HttpVersion.Version11
-                req.SendChunked = True
 
                 Me.Cursor = Cursors.WaitCursor
 
@@ -299,6 +298,8 @@ Public Class frmDownload
 
                 End While
 
+                resp.Close()
+
                 If lSystemCancelled Then
 
                     lblProgress.Text = "Download cancelled"
@@ -386,6 +387,7 @@ Public Class frmDownload
         System.Windows.Forms.Application.DoEvents()
 
         lDirty = False
+        ProgBar.Maximum = 100
 
         If FilterModsToProcess() Then
 

@@ -57,7 +57,7 @@ Public Class frmInvest
         End If
 
         ' ** Initialize the Download Field...
-        If File.Exists(Application.StartupPath & "\Downloads\a2krt.exe") Then
+        If File.Exists(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe") Then
             btn01.Text = "Install"
         Else
             btn01.Text = "Download"
@@ -223,7 +223,6 @@ Public Class frmInvest
             lHttpWebRequest.Timeout = Helpers.iTimeOut
             lHttpWebRequest.KeepAlive = True
             lHttpWebRequest.ProtocolVersion = System.Net.HttpVersion.Version11
-            lHttpWebRequest.SendChunked = True
 
             ' ---------------------------------------------------------------------------------------------
             '   Get the respone from the Internet resource
@@ -522,15 +521,15 @@ Public Class frmInvest
 
         Select Case btn01.Text
             Case "Download"
-                If File.Exists(Application.StartupPath & "\Downloads\a2krt.exe") Then
+                If File.Exists(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe") Then
                     Exit Select
                 Else
                     DownloadFromServer(ccUrl)
                 End If
             Case "Install"
-                If File.Exists(Application.StartupPath & "\Downloads\a2krt.exe") Then
+                If File.Exists(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe") Then
                     Try
-                        Process.Start(Application.StartupPath & "\Downloads\a2krt.exe")
+                        Process.Start(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe")
                     Catch oExcept As Exception
 
                     End Try
@@ -545,7 +544,7 @@ Public Class frmInvest
 
         End Select
 
-        If File.Exists(Application.StartupPath & "\Downloads\a2krt.exe") Then
+        If File.Exists(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe") Then
             btn01.Text = "Install"
         Else
             btn01.Text = "Download"

@@ -44,7 +44,8 @@ Public Class frmMessage
                 btnMessageOk.Text = "Yes"
                 btnMessageCancel.Text = "No"
             Case Else
-                btnMessageOk.Visible = False
+                ' A modal message still needs its OK to be closed.
+                btnMessageOk.Visible = Me.Modal
                 btnMessageCancel.Visible = False
         End Select
 

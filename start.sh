@@ -1,0 +1,18 @@
+#!/usr/bin/env bash
+# Starts the stand-in for the vendor's feed server (stubs/feedserver, nginx on 127.0.0.1:8089),
+# then the program under Mono; stops the stand-in by its process id when the program closes.
+set -u
+cd "$(dirname "$0")"
+dotnet build 002_DALRETIX/src/DALRETIX.vbproj -nologo -v q || exit 1
+nginx -p "$PWD/stubs/feedserver" -c nginx.conf &
+FEEDSERVER=$!
+export MONO_IOMAP=all
+export ALLUSERSPROFILE="${ALLUSERSPROFILE:-$HOME/.dalretix}"
+export http_proxy=http://127.0.0.1:8089
+mkdir -p "$ALLUSERSPROFILE"
+if [ -n "${DISPLAY:-}" ]; then
+    mono 002_DALRETIX/src/bin/Debug/net48/DALRETIX.exe
+else
+    xvfb-run -a mono 002_DALRETIX/src/bin/Debug/net48/DALRETIX.exe
+fi
+kill "$FEEDSERVER"
