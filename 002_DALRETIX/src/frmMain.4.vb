@@ -31,11 +31,11 @@ Partial Public Class frmMain
             ' TopMost is cleared before launching so the started program can come in front of the
             ' menu. Nothing in this handler sets it back.
             TopMost = False
-            ' The executable part of _exe_value is joined to cLaunchPath with a backslash, and the
-            ' whole path is wrapped in quotes. For cLaunchPath C:\Apps\Calc and an executable part
-            ' calc.exe, the file name becomes "C:\Apps\Calc\calc.exe", quotes included. If
-            ' cLaunchPath already ends in a backslash, the path gets a doubled separator.
-            Dim lExe As String = """" & LocA01Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA01Info._exe_value) & """"
+            ' The executable part of _exe_value is joined to cLaunchPath with a backslash. For
+            ' cLaunchPath C:\Apps\Calc and an executable part calc.exe, the file name becomes
+            ' C:\Apps\Calc\calc.exe. If cLaunchPath already ends in a backslash, the path gets a
+            ' doubled separator.
+            Dim lExe As String = LocA01Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA01Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -77,9 +77,9 @@ Partial Public Class frmMain
                 pbA01.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA01Info._p01_value))
                 pbA01.Refresh()
             Else
-                ' Image.FromFile keeps the file open while the image is in use, so the file cannot
+                ' The image keeps its file stream open while it is in use, so the file cannot
                 ' be replaced while it is displayed.
-                pbA01.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA01Info._p01_value)
+                pbA01.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA01Info._p01_value))
                 pbA01.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -113,7 +113,7 @@ Partial Public Class frmMain
                 pbA01.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA01Info._p02_value))
                 pbA01.Refresh()
             Else
-                pbA01.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA01Info._p02_value)
+                pbA01.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA01Info._p02_value))
                 pbA01.Refresh()
             End If
         End If
@@ -142,7 +142,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA02Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA02Info._exe_value) & """"
+            Dim lExe As String = LocA02Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA02Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -172,7 +172,7 @@ Partial Public Class frmMain
                 pbA02.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA02Info._p01_value))
                 pbA02.Refresh()
             Else
-                pbA02.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA02Info._p01_value)
+                pbA02.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA02Info._p01_value))
                 pbA02.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -200,7 +200,7 @@ Partial Public Class frmMain
                 pbA02.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA02Info._p02_value))
                 pbA02.Refresh()
             Else
-                pbA02.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA02Info._p02_value)
+                pbA02.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA02Info._p02_value))
                 pbA02.Refresh()
             End If
         End If
@@ -232,7 +232,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA03Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA03Info._exe_value) & """"
+            Dim lExe As String = LocA03Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA03Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -262,7 +262,7 @@ Partial Public Class frmMain
                 pbA03.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA03Info._p01_value))
                 pbA03.Refresh()
             Else
-                pbA03.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA03Info._p01_value)
+                pbA03.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA03Info._p01_value))
                 pbA03.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -290,7 +290,7 @@ Partial Public Class frmMain
                 pbA03.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA03Info._p02_value))
                 pbA03.Refresh()
             Else
-                pbA03.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA03Info._p02_value)
+                pbA03.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA03Info._p02_value))
                 pbA03.Refresh()
             End If
         End If
@@ -319,7 +319,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA04Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA04Info._exe_value) & """"
+            Dim lExe As String = LocA04Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA04Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -349,7 +349,7 @@ Partial Public Class frmMain
                 pbA04.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA04Info._p01_value))
                 pbA04.Refresh()
             Else
-                pbA04.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA04Info._p01_value)
+                pbA04.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA04Info._p01_value))
                 pbA04.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -377,7 +377,7 @@ Partial Public Class frmMain
                 pbA04.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA04Info._p02_value))
                 pbA04.Refresh()
             Else
-                pbA04.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA04Info._p02_value)
+                pbA04.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA04Info._p02_value))
                 pbA04.Refresh()
             End If
         End If
@@ -406,7 +406,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA05Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA05Info._exe_value) & """"
+            Dim lExe As String = LocA05Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA05Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -436,7 +436,7 @@ Partial Public Class frmMain
                 pbA05.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA05Info._p01_value))
                 pbA05.Refresh()
             Else
-                pbA05.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA05Info._p01_value)
+                pbA05.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA05Info._p01_value))
                 pbA05.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -464,7 +464,7 @@ Partial Public Class frmMain
                 pbA05.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA05Info._p02_value))
                 pbA05.Refresh()
             Else
-                pbA05.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA05Info._p02_value)
+                pbA05.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA05Info._p02_value))
                 pbA05.Refresh()
             End If
         End If
@@ -493,7 +493,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA06Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA06Info._exe_value) & """"
+            Dim lExe As String = LocA06Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA06Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -523,7 +523,7 @@ Partial Public Class frmMain
                 pbA06.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA06Info._p01_value))
                 pbA06.Refresh()
             Else
-                pbA06.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA06Info._p01_value)
+                pbA06.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA06Info._p01_value))
                 pbA06.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -551,7 +551,7 @@ Partial Public Class frmMain
                 pbA06.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA06Info._p02_value))
                 pbA06.Refresh()
             Else
-                pbA06.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA06Info._p02_value)
+                pbA06.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA06Info._p02_value))
                 pbA06.Refresh()
             End If
         End If
@@ -580,7 +580,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA07Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA07Info._exe_value) & """"
+            Dim lExe As String = LocA07Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA07Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe
@@ -610,7 +610,7 @@ Partial Public Class frmMain
                 pbA07.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA07Info._p01_value))
                 pbA07.Refresh()
             Else
-                pbA07.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA07Info._p01_value)
+                pbA07.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA07Info._p01_value))
                 pbA07.Refresh()
             End If
             lblNotInstalled.Visible = False
@@ -638,7 +638,7 @@ Partial Public Class frmMain
                 pbA07.Image = New System.Drawing.Bitmap(GetEmbeddedResourceStream("DALRETIX." & LocA07Info._p02_value))
                 pbA07.Refresh()
             Else
-                pbA07.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & LocA07Info._p02_value)
+                pbA07.Image = System.Drawing.Image.FromStream(IO.File.OpenRead(cDataFolder & "\" & cSystemFolder & "\" & LocA07Info._p02_value))
                 pbA07.Refresh()
             End If
         End If
@@ -667,7 +667,7 @@ Partial Public Class frmMain
             Me.Cursor = System.Windows.Forms.Cursors.WaitCursor
             Me.Refresh()
             TopMost = False
-            Dim lExe As String = """" & LocA08Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA08Info._exe_value) & """"
+            Dim lExe As String = LocA08Info.cLaunchPath & "\" & Helpers.ReturnWithoutParameter(LocA08Info._exe_value)
             Dim lProc As New System.Diagnostics.ProcessStartInfo()
             lProc.UseShellExecute = True
             lProc.FileName = lExe

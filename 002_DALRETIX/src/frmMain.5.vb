@@ -40,9 +40,9 @@ Partial Public Class frmMain
                 pbA08.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA08Info._p01_value
-                ' Image.FromFile keeps the file open for as long as the image exists. The hover
+                ' The image keeps its file stream open for as long as it exists. The hover
                 ' picture in the system folder stays locked while it is shown.
-                pbA08.Image = Image.FromFile(str)
+                pbA08.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA08.Refresh()
             End If
 
@@ -78,7 +78,7 @@ Partial Public Class frmMain
                 pbA08.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA08Info._p02_value
-                pbA08.Image = Image.FromFile(str)
+                pbA08.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA08.Refresh()
             End If
 
@@ -125,10 +125,9 @@ Partial Public Class frmMain
                     Me.TopMost = False
 
                     str = ""
-                    ' The launch path is quoted because it may contain spaces. Only the executable
-                    ' part of _exe_value goes into FileName, and the parameter part goes into
-                    ' Arguments, so the quotes never wrap the parameters.
-                    str = """" & LocA09Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA09Info._exe_value) & """"
+                    ' Only the executable part of _exe_value goes into FileName, and the parameter
+                    ' part goes into Arguments.
+                    str = LocA09Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA09Info._exe_value)
 
                     Dim P As New ProcessStartInfo
 
@@ -171,7 +170,7 @@ Partial Public Class frmMain
                 pbA09.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA09Info._p01_value
-                pbA09.Image = Image.FromFile(str)
+                pbA09.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA09.Refresh()
             End If
 
@@ -205,7 +204,7 @@ Partial Public Class frmMain
                 pbA09.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA09Info._p02_value
-                pbA09.Image = Image.FromFile(str)
+                pbA09.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA09.Refresh()
             End If
 
@@ -248,7 +247,7 @@ Partial Public Class frmMain
                     Me.TopMost = False
 
                     str = ""
-                    str = """" & LocA10Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA10Info._exe_value) & """"
+                    str = LocA10Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA10Info._exe_value)
 
                     Dim P As New ProcessStartInfo
 
@@ -289,7 +288,7 @@ Partial Public Class frmMain
                 pbA10.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA10Info._p01_value
-                pbA10.Image = Image.FromFile(str)
+                pbA10.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA10.Refresh()
             End If
 
@@ -323,7 +322,7 @@ Partial Public Class frmMain
                 pbA10.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA10Info._p02_value
-                pbA10.Image = Image.FromFile(str)
+                pbA10.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA10.Refresh()
             End If
 
@@ -366,7 +365,7 @@ Partial Public Class frmMain
                     Me.TopMost = False
 
                     str = ""
-                    str = """" & LocA11Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA11Info._exe_value) & """"
+                    str = LocA11Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA11Info._exe_value)
 
                     Dim P As New ProcessStartInfo
 
@@ -407,7 +406,7 @@ Partial Public Class frmMain
                 pbA11.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA11Info._p01_value
-                pbA11.Image = Image.FromFile(str)
+                pbA11.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA11.Refresh()
             End If
 
@@ -441,7 +440,7 @@ Partial Public Class frmMain
                 pbA11.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA11Info._p02_value
-                pbA11.Image = Image.FromFile(str)
+                pbA11.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA11.Refresh()
             End If
 
@@ -484,7 +483,7 @@ Partial Public Class frmMain
                     Me.TopMost = False
 
                     str = ""
-                    str = """" & LocA12Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA12Info._exe_value) & """"
+                    str = LocA12Info.cLaunchPath & "\" & ReturnWithoutParameter(LocA12Info._exe_value)
 
                     Dim P As New ProcessStartInfo
 
@@ -525,7 +524,7 @@ Partial Public Class frmMain
                 pbA12.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA12Info._p01_value
-                pbA12.Image = Image.FromFile(str)
+                pbA12.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA12.Refresh()
             End If
 
@@ -559,7 +558,7 @@ Partial Public Class frmMain
                 pbA12.Refresh()
             Else
                 str = cDataFolder & "\" & cSystemFolder & "\" & LocA12Info._p02_value
-                pbA12.Image = Image.FromFile(str)
+                pbA12.Image = Image.FromStream(IO.File.OpenRead(str))
                 pbA12.Refresh()
             End If
 

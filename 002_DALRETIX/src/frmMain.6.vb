@@ -531,10 +531,11 @@ Partial Public Class frmMain
         ccLink = ""
         ' The path is built from ccModuleInfo.cLaunchPath, not from txtModuleLaunchFolder, so the
         ' test runs whatever folder the module record holds.
-        ccLink = """" & ccModuleInfo.cLaunchPath & "\" & ccModuleInfo._exe_value & """"
+        ccLink = ccModuleInfo.cLaunchPath & "\" & ReturnWithoutParameter(ccModuleInfo._exe_value)
         Dim filestartinfo As New System.Diagnostics.ProcessStartInfo
         filestartinfo.UseShellExecute = True
         filestartinfo.FileName = ccLink
+        filestartinfo.Arguments = ReturnParameter(ccModuleInfo._exe_value)
         ' Process.Start returns once the process has started and does not wait for it to exit. The
         ' wait cursor therefore lasts only for the start itself. If the start throws, the restore
         ' steps below never run, so the cursor stays on wait and the pictures stay disabled.

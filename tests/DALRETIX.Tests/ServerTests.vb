@@ -158,7 +158,7 @@ Public Class ServerTests
             Assert.True(H.lUseProxy)
             Assert.Equal("8089", H.aEpInfo.pPort)
             ' Without any other proxy, the feeds reach the stand-in through the program's setting.
-            Net.WebRequest.DefaultWebProxy = Net.GlobalProxySelection.GetEmptyWebProxy()
+            Net.WebRequest.DefaultWebProxy = Nothing
             Try
                 Assert.True(H.TestServerConnection())
             Finally

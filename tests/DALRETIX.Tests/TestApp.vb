@@ -21,6 +21,10 @@ Friend Module TestApp
         Return cRoot
     End Function
 
+    Friend Function NewDataRootPath() As String
+        Return cRoot
+    End Function
+
     ''' <summary>The default instance of frmMain, shown, so that its Load runs.</summary>
     Friend Function StartMainWindow(Optional ByVal lActivated As Boolean = False) As frmMain
         NewDataRoot()
