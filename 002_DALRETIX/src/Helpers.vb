@@ -1210,6 +1210,9 @@ L0:
             aEpInfo.pDomain = cDalretixPxy.ReadFrom(Pxy, "[Proxy]", "Domain", "")
         Else
         End If
+        ' The feed requests use the proxy as these flags say.
+        lUseProxy = (LCase(aEpInfo.pUse) = "yes")
+        lUseProxyDefaultCredentials = (LCase(aEpInfo.pDefault) = "yes")
 
     End Sub
 

@@ -43,7 +43,6 @@ Partial Public Class frmMain
         cPrefix = cDataFolder & "\" & cSystemFolder & "\" & My.Application.Info.AssemblyName
         Ini.FileName = cPrefix & "_Menu.ini"
         CheckCreateIniFle(Ini.FileName)
-        cDalretixIni.LoadIniFile(Ini)
         Dwl.FileName = cPrefix & "_Dwnl.ini"
         CheckCreateDwlFle(Dwl.FileName)
         cDalretixDwl.LoadIniFile(Dwl)
@@ -54,10 +53,8 @@ Partial Public Class frmMain
         CheckCreateProxyEmailFile(Pxy.FileName)
         cDalretixPxy.LoadIniFile(Pxy)
         ReadEpInfoFile(Pxy.FileName)
-        lUseProxy = (LCase(aEpInfo.pUse) = "yes")
-        lUseProxyDefaultCredentials = (LCase(aEpInfo.pDefault) = "yes")
 
-        'Buttons and tiles; the Mnu2 file is made from the tiles' launch paths
+        'Buttons and tiles (SetupModules loads the ini); the Mnu2 file is made from the tiles' launch paths
         cNotInstalled = "Not installed"
         SetupButtons()
         SetupModules()

@@ -51,8 +51,6 @@ Public Class frmProxy
         aEpInfo.pDomain = Trim(txtPDomain.Text)
 
         UpdateEpInfoFile(Pxy.FileName)
-        lUseProxy = (LCase(aEpInfo.pUse) = "yes")
-        lUseProxyDefaultCredentials = (LCase(aEpInfo.pDefault) = "yes")
         Me.Close()
     End Sub
 
