@@ -3227,7 +3227,7 @@ L0:
                     Catch ex As Exception
                     End Try
                     File.Copy(cModFile, cModDestinationFile2)
-                    cExe = """" & cDataFolder & "\" & cSystemFolder & "\" & ccUpdater & """"
+                    cExe = cDataFolder & "\" & cSystemFolder & "\" & ccUpdater
                     Pp = Process.Start(cExe)
                     Pp.Close()
                     Environment.Exit(1)

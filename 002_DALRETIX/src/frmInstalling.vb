@@ -110,8 +110,7 @@ Public Class frmInstalling
                     Case 0
                         'don't run it, but assign new future action
                     Case 1
-                        'run it - enclose in quotes if needed
-                        cLaunch = Chr(34) & cLaunch & Chr(34)
+                        'run it
                         Dim piPowerPoint As Process = Process.Start(cLaunch)
                         piPowerPoint.WaitForExit()
                         piPowerPoint.Close()

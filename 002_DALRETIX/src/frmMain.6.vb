@@ -359,7 +359,7 @@ Partial Public Class frmMain
             Else
                 'No Doc
                 ccDocumentation = My.Application.Info.DirectoryPath & "\" & cSystemFolder & "\" & "DALRETIX_QuickStart.exe"
-                args = """" & ccDocumentation & """"
+                args = ccDocumentation
                 Dim filestartinfo As New System.Diagnostics.ProcessStartInfo
                 filestartinfo.UseShellExecute = True
                 filestartinfo.FileName = args

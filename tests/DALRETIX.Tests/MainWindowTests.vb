@@ -6,22 +6,21 @@ Imports H = DALRETIX.Helpers
 Public Class MainWindowTests
 
     ''' <summary>
-    ''' A module in a slot whose executable is a small script that notes its start and arguments
-    ''' in started.txt beside it. Returns the launch folder.
+    ''' A module in a slot whose executable is the stand-in module program, written as a download
+    ''' writes it (no run bit). Returns the launch folder.
     ''' </summary>
     Private Shared Function SetModule(ByVal frm As frmMain, ByVal cSection As String, ByVal cModule As String, Optional ByVal cStatus As String = "active", Optional ByVal lInstalled As Boolean = True) As String
         Dim cFolder As String = (H.cDataFolder & "/" & cModule).Replace("\", "/")
         Directory.CreateDirectory(cFolder)
         If lInstalled Then
-            File.WriteAllText(cFolder & "/mod.sh", "#!/bin/sh" & vbLf & "echo ""$@"" > """ & cFolder & "/started.txt""" & vbLf)
-            Process.Start(New ProcessStartInfo("chmod", "+x """ & cFolder & "/mod.sh""") With {.UseShellExecute = False}).WaitForExit()
+            File.WriteAllBytes(cFolder & "/moda.exe", File.ReadAllBytes(ServedProgram("moda.exe")))
         End If
         File.Copy(Path.Combine(NewDataRootPath(), "hover.jpg"), H.cDataFolder & "/System/" & cModule & "_p01.jpg", True)
         File.WriteAllText(H.cDataFolder & "/System/" & cModule & ".txt", cModule & " description")
         H.cDalretixIni.WriteTo(H.Ini, cSection, "module", cModule)
         H.cDalretixIni.WriteTo(H.Ini, cSection, "mstatus", cStatus)
         H.cDalretixIni.WriteTo(H.Ini, cSection, "launchpath", cFolder)
-        H.cDalretixIni.WriteTo(H.Ini, cSection, "_exe", "0001|now|mod.sh /Designer")
+        H.cDalretixIni.WriteTo(H.Ini, cSection, "_exe", "0001|now|moda.exe /Designer")
         H.cDalretixIni.WriteTo(H.Ini, cSection, "_txt", "0001|now|" & cModule & ".txt")
         H.cDalretixIni.WriteTo(H.Ini, cSection, "_p01", "0001|now|" & cModule & "_p01.jpg")
         H.cDalretixIni.WriteTo(H.Ini, cSection, "_p02", "0001|now|" & cModule & "_p01.jpg")
@@ -31,11 +30,7 @@ Public Class MainWindowTests
     End Function
 
     Private Shared Function Started(ByVal cFolder As String) As String
-        For i As Integer = 1 To 50
-            If File.Exists(cFolder & "/started.txt") Then Return File.ReadAllText(cFolder & "/started.txt").Trim()
-            Threading.Thread.Sleep(100)
-        Next
-        Return Nothing
+        Return LoggedRun(cFolder & "/moda.exe")
     End Function
 
     Private Shared Function StartWithPicture() As frmMain
@@ -61,7 +56,7 @@ Public Class MainWindowTests
             Assert.False(frm.lblText.Visible)
 
             ClickOn(frm.pbA01)
-            Assert.Equal("/Designer", Started(cFolder))
+            Assert.Equal("moda.exe /Designer", Started(cFolder))
             Assert.True(frm.pbA01.Enabled)
         Finally
             CloseMainWindow()
@@ -79,7 +74,7 @@ Public Class MainWindowTests
             ClickOn(frm.pbA09)
             ClickOn(frm.pbA12)
             Assert.Null(Started(cInactive))
-            Assert.False(File.Exists(cMissing & "/started.txt"))
+            Assert.False(File.Exists(cMissing & "/moda.exe.log"))
             RaiseOn(frm.pbA09, "MouseEnter")
             Assert.True(frm.lblNotInstalled.Visible)
             Assert.Equal(H.cNotInstalled, frm.lblNotInstalled.Text)
@@ -107,7 +102,7 @@ Public Class MainWindowTests
                 ' The right folder: green, Test enabled.
                 ClickOn(frm.pbA01)
                 Assert.Equal("MODX", frm.lblModule.Text)
-                Assert.Equal("\mod.sh", frm.lblExecutable.Text)
+                Assert.Equal("\moda.exe", frm.lblExecutable.Text)
                 Assert.Equal(cFolder, frm.txtModuleLaunchFolder.Text)
                 Assert.True(frm.btnSetUpTest.Enabled)
 
@@ -119,7 +114,7 @@ Public Class MainWindowTests
 
                 frm.txtModuleToolTip.Text = "My tip"
                 frm.btnSetUpTest.PerformClick()
-                Assert.Equal("/Designer", Started(cFolder))
+                Assert.Equal("moda.exe /Designer", Started(cFolder))
                 Assert.Equal("My tip", H.LocA01Info._mnu_value)
                 Assert.Equal(cFolder, H.Mnu2ReadLaunchPathGivenModule("MODX"))
 
@@ -128,7 +123,7 @@ Public Class MainWindowTests
                 Assert.False(frm.pSetup.Visible)
                 Assert.Empty(d.Errors)
             End Using
-            File.Delete(cFolder & "/started.txt")
+            File.Delete(cFolder & "/moda.exe.log")
             ClickOn(frm.pbA01)
             Assert.NotNull(Started(cFolder))
         Finally
@@ -157,20 +152,24 @@ Public Class MainWindowTests
     End Sub
 
     ''' <summary>
-    ''' Mail, documentation and company site hand their address or path to the shell; this
-    ''' machine has no opener, so the documentation and the site stop at that call.
+    ''' Mail and the company site hand their address to the shell; this machine has no opener, so
+    ''' the site stops at that call. Help, with no PDF documentation, starts the quick start.
     ''' </summary>
     <Fact>
-    Public Sub MailDocumentationAndCompany_GoAsFarAsTheShell()
+    Public Sub MailCompanyAndHelp_GoAsFarAsTheShellOrStartTheQuickStart()
         Dim frm As frmMain = StartMainWindow()
+        Dim cQuickStart As String = DALRETIX.My.MyProject.Application.Info.DirectoryPath & "/System/DALRETIX_QuickStart.exe"
+        Directory.CreateDirectory(Path.GetDirectoryName(cQuickStart))
+        File.Copy(ServedProgram("moda.exe"), cQuickStart, True)
         Try
             ClickOn(frm.pbM06)
-            For Each pb As PictureBox In {frm.pbM07, frm.pbCompany}
-                Dim ex As Exception = Assert.ThrowsAny(Of TargetInvocationException)(Sub() ClickOn(pb))
-                Assert.Contains("Process.Start", ex.InnerException.StackTrace)
-            Next
+            ClickOn(frm.pbM07)
+            Assert.Equal("DALRETIX_QuickStart.exe", LoggedRun(cQuickStart))
+            Dim ex As Exception = Assert.ThrowsAny(Of TargetInvocationException)(Sub() ClickOn(frm.pbCompany))
+            Assert.Contains("Process.Start", ex.InnerException.StackTrace)
         Finally
             CloseMainWindow()
+            Directory.Delete(Path.GetDirectoryName(cQuickStart), True)
         End Try
     End Sub
 

@@ -85,7 +85,7 @@ Public Class ServerTests
                 d.Answer("frmInstallChoice", Sub(f)
                                                  nChoice += 1
                                                  Dim c As frmInstallChoice = CType(f, frmInstallChoice)
-                                                 If nChoice = 1 Then c.btnSkipNow.PerformClick() Else c.btnAlreadyInstalled.PerformClick()
+                                                 If nChoice = 1 Then c.btnSkipNow.PerformClick() Else c.btnInstall.PerformClick()
                                              End Sub)
                 ClickOn(frm.pbM01)
                 Assert.Empty(d.Errors)
@@ -100,10 +100,11 @@ Public Class ServerTests
             ' Downloaded, then processed to their places by their action codes.
             Assert.True(DataFile("Downloads", "moda_setup.exe"), "Downloads")
             Assert.True(DataFile("System", "moda_p02.jpg"), "System")
-            Assert.True(DataFile("Info", "modb.pdf"), "Info")
+            Assert.True(DataFile("Info", "moda.pdf"), "Info")
             Assert.Equal("done", DwlAction("[MODA]", "0001_txt"))
             Assert.Equal("0101", DwlAction("[MODA]", "0001_exe"))
-            ' Skipped install stays offered; an installed one is done.
+            ' Skipped install stays offered; MODB, with no guide, ran its installer and is done.
+            Assert.Equal("modb_setup.exe", LoggedRun(H.cDataFolder & "\Downloads\modb_setup.exe"))
             Assert.Equal("0031", DwlAction("[MODA]", "0001_app"))
             Assert.Equal("done", DwlAction("[MODB]", "0001_app"))
             ' The licensed modules take their tiles.
@@ -170,7 +171,7 @@ Public Class ServerTests
     End Sub
 
     <Fact>
-    Public Sub Investigate_DownloadsTheRuntimeAndOffersItsInstall()
+    Public Sub Investigate_DownloadsTheRuntimeAndInstallsIt()
         Dim frm As frmMain = StartMainWindow()
         Dim cButton As String = ""
         Try
@@ -179,6 +180,7 @@ Public Class ServerTests
                                           Dim i As frmInvest = CType(f, frmInvest)
                                           i.btn01.PerformClick()
                                           cButton = i.btn01.Text
+                                          i.btn01.PerformClick()
                                           i.btnCancel.PerformClick()
                                       End Sub)
                 ClickOn(frm.pbM05)
@@ -186,6 +188,7 @@ Public Class ServerTests
             End Using
             Assert.True(DataFile("Downloads", "a2krt.exe"))
             Assert.Equal("Install", cButton)
+            Assert.Equal("a2krt.exe", LoggedRun(H.cDataFolder & "\Downloads\a2krt.exe"))
         Finally
             CloseMainWindow()
         End Try

@@ -67,6 +67,21 @@ Friend Module TestApp
         Application.DoEvents()
     End Sub
 
+    ''' <summary>The stand-in for the outside programs, as the feed-server stand-in serves it.</summary>
+    Friend Function ServedProgram(ByVal cName As String) As String
+        Return Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../stubs/feedserver/www/downloads", cName))
+    End Function
+
+    ''' <summary>The line that the stand-in program at this path logged when it ran, or Nothing.</summary>
+    Friend Function LoggedRun(ByVal cProgram As String) As String
+        Dim cLog As String = cProgram.Replace("\", "/") & ".log"
+        For i As Integer = 1 To 50
+            If File.Exists(cLog) Then Return File.ReadAllText(cLog).Trim()
+            Threading.Thread.Sleep(100)
+        Next
+        Return Nothing
+    End Function
+
     ''' <summary>Calls a private member of the main window, as its own handlers do.</summary>
     Friend Function CallPrivate(ByVal frm As Object, ByVal cName As String, ParamArray args() As Object) As Object
         Return frm.GetType().GetMethod(cName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, args)
