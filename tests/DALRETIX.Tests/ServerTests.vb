@@ -117,6 +117,15 @@ Public Class ServerTests
             frm = ReopenMainWindow()
             Assert.StartsWith("Module A", H.LocA01Info.__TextFileContent)
             Assert.NotNull(frm.pbA01.Image)
+            ' The next check offers the skipped install again; "already installed" ends it.
+            Using d As New DialogAnswers()
+                d.Answer("frmDownload", Sub(f) CType(f, frmDownload).btnStart.PerformClick())
+                d.Answer("frmInstalling", Sub(f) CType(f, frmInstalling).btnStart.PerformClick())
+                d.Answer("frmInstallChoice", Sub(f) CType(f, frmInstallChoice).btnAlreadyInstalled.PerformClick())
+                ClickOn(frm.pbM01)
+                Assert.Equal({"frmDownload", "frmInstalling", "frmInstallChoice"}, d.Seen)
+            End Using
+            Assert.Equal("done", DwlAction("[MODA]", "0001_app"))
         Finally
             CloseMainWindow()
         End Try
