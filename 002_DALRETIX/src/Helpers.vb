@@ -1289,6 +1289,7 @@ L0:
 
                 lFileLoad = True
             Catch ex As Exception
+                If sw IsNot Nothing Then sw.Dispose()
                 lFileLoad = False
             End Try
         Else
@@ -1985,8 +1986,8 @@ L0:
 
         ' set up defaults
         OpenEmail = True
-        sAddress = DEFAULT_EMAIL
-        Subject = DEFAULT_SUBJECT
+        sAddress = IIf(EmailAddress = "", DEFAULT_EMAIL, EmailAddress)
+        If Subject = "" Then Subject = DEFAULT_SUBJECT
 
         ' assign to what will be the true string to send
         sFull = sAddress
@@ -2140,7 +2141,7 @@ L1:         If nDmodsToDownload <> 0 Then
             aDmodsToDownload(nDmodsToDownload).cModTag2 = aDmodsOnServer(NN).cModTag2
             aDmodsToDownload(nDmodsToDownload).cModTag3 = aDmodsOnServer(NN).cModTag3
             aDmodsToDownload(nDmodsToDownload).cModTag4 = aDmodsOnServer(NN).cModTag4
-            aDmodsToDownload(nDmodsToDownload).cModTag5 = aDmodsOnServer(NN).cModTag1
+            aDmodsToDownload(nDmodsToDownload).cModTag5 = aDmodsOnServer(NN).cModTag5
             '
             aDmodsToDownload(nDmodsToDownload).lModMenuDone = False
             aDmodsToDownload(nDmodsToDownload).lModMenuDone2 = False
@@ -2356,7 +2357,7 @@ L7:     Next
                     cLine = cLine & aDmodsToProcess(NN).cModSize & "|"
                     cLine = cLine & aDmodsToProcess(NN).cModValue & "|"
                     cLine = cLine & aDmodsToProcess(NN).cModFolder
-                    cLine = cLine & aDmodsOnServer(NN).cModTag1 & vbCrLf
+                    cLine = cLine & aDmodsToProcess(NN).cModTag1 & vbCrLf
                     DumpToFile(cLine, cString)
                 Next
             End If
@@ -2957,7 +2958,7 @@ NextSection:
                     cLine = cLine & aDmodsToInstall(NN).cModSize & "|"
                     cLine = cLine & aDmodsToInstall(NN).cModValue & "|"
                     cLine = cLine & aDmodsToInstall(NN).cModFolder
-                    cLine = cLine & aDmodsOnServer(NN).cModTag1 & vbCrLf
+                    cLine = cLine & aDmodsToInstall(NN).cModTag1 & vbCrLf
                     DumpToFile(cLine, cString)
                 Next
             End If
@@ -3547,6 +3548,7 @@ L0:
                 cString = cString & aSrvLicense(n).cFolder & "|"
                 cString = cString & aSrvLicense(n).cDownloadUrl
                 DumpToFile(cString, cFileName)
+                cString = ""
             Next
         End If
 

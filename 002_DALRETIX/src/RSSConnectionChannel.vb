@@ -47,6 +47,7 @@ Public Class RSSConnectionChannel
     ''' </summary>
     Private Function GetXMLDoc(ByVal node As String) As XmlNodeList
         Dim nodes As XmlNodeList = Nothing
+        Dim response As WebResponse = Nothing
         Try
             Dim request As WebRequest = WebRequest.Create(Me.FeedURL)
 
@@ -71,7 +72,7 @@ Public Class RSSConnectionChannel
             End If
 skipIt:
 
-            Dim response As WebResponse = request.GetResponse()
+            response = request.GetResponse()
             Dim xmlStream As Stream = response.GetResponseStream()
 
             Dim xmlDoc As New XmlDocument()
@@ -86,6 +87,8 @@ skipIt:
             nodes = xmlDoc.SelectNodes(node)
         Catch ex As Exception
 
+        Finally
+            If response IsNot Nothing Then response.Close()
         End Try
 
         Return nodes
@@ -94,8 +97,10 @@ skipIt:
     Private Sub GetChannelInfo()
         Dim xTitleNodes As XmlNodeList = GetXMLDoc("rss/channel")
 
-        ' Only the first channel element is read.
-        Title = xTitleNodes(0).SelectSingleNode("title").InnerText
+        ' Only the first channel element is read; a feed without one leaves the title empty.
+        If xTitleNodes Is Nothing OrElse xTitleNodes.Count = 0 Then Exit Sub
+        Dim xTitle As XmlNode = xTitleNodes(0).SelectSingleNode("title")
+        If xTitle IsNot Nothing Then Title = xTitle.InnerText
     End Sub
 
 End Class

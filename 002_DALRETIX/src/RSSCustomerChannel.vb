@@ -428,8 +428,9 @@ skipIt:
             ' The inner handler covers the download and the XML load. The outer one covers request
             ' creation, credentials and proxy setup, such as an unsupported URL scheme. Each
             ' reports a different message number.
+            Dim response As WebResponse = Nothing
             Try
-                Dim response As WebResponse = request.GetResponse()
+                response = request.GetResponse()
                 Dim xmlStream As Stream = response.GetResponseStream()
 
                 Dim xmlDoc As New XmlDocument()
@@ -449,6 +450,8 @@ skipIt:
                 cErrorMsg = "EError GetXMLDoc Customer Channel 1"
                 DalretixLog(cErrorMsg)
                 MsgBox(cErrorMsg)
+            Finally
+                If response IsNot Nothing Then response.Close()
             End Try
 
         Catch ex As Exception

@@ -129,6 +129,7 @@ Public Class RSSDownloadChannel
         Dim fWebRequestLoadXML As String : fWebRequestLoadXML = "no"
 
         Dim xList As XmlNodeList = Nothing
+        Dim feedResponse As System.Net.WebResponse = Nothing
         Try
 
             Dim feedRequest As System.Net.WebRequest = System.Net.WebRequest.Create(FeedURL)
@@ -163,7 +164,7 @@ Public Class RSSDownloadChannel
                 End If
             End If
 
-            Dim feedResponse As System.Net.WebResponse = feedRequest.GetResponse()
+            feedResponse = feedRequest.GetResponse()
             fWebRequestResponse = "ok"
             Dim xmlStream As System.IO.Stream = feedResponse.GetResponseStream()
             fWebRequestStream = "ok"
@@ -195,6 +196,8 @@ Public Class RSSDownloadChannel
             cErrorMsg &= "WebRequest LoadXML : " & fWebRequestLoadXML & vbCrLf
             DalretixLog(cErrorMsg)
             MsgBox(cErrorMsg)
+        Finally
+            If feedResponse IsNot Nothing Then feedResponse.Close()
         End Try
         Return xList
     End Function

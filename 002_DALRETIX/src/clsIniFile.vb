@@ -198,6 +198,7 @@ ErrHandler:
 
 ErrHandler:
 
+        FileClose(FileNumber)
         ErrorMessage = "Error " & CStr(Err.Number) & " (" & Err.Description & ") occurred while reading " & Ini.FileName & " from disk."
 
         DisplayErrorMessage(ErrorMessage, "LoadIniFile")
@@ -226,6 +227,7 @@ ErrHandler:
 
 ErrHandler:
 
+        FileClose(FileNumber)
         ErrorMessage = "Error " & CStr(Err.Number) & " (" & Err.Description & ") occurred while writing " & Ini.FileName & " to disk."
 
         DisplayErrorMessage(ErrorMessage, "WriteIniFile")
@@ -294,7 +296,7 @@ ErrHandler:
             Exit Sub
         End If
 
-        If Ini.SectionCount = 1 Then
+        If Ini.SectionCount = 1 AndAlso Ini.SectionIndex(1) = 1 Then
             ClearIni(Ini)
             Exit Sub
         End If

@@ -30,6 +30,7 @@ Public Class frmDownload
 
     Dim lContinue As Boolean = False
     Dim lDirty As Boolean = False
+    Dim lDownloaded As Boolean = False
 
     Dim cFileName As String = ""
     Dim cSrceFolder As String = ""
@@ -51,7 +52,7 @@ Public Class frmDownload
         Me.KeyPreview = True
 
         If File.Exists(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis) Then
-            Me.BackgroundImage = Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis2)
+            Me.BackgroundImage = Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis)
         Else
             Me.BackgroundImage = New Bitmap(GetEmbeddedResourceStream("DALRETIX." & cBkbasis))
         End If
@@ -99,14 +100,18 @@ Public Class frmDownload
             DoDownloading()
 
         Catch ex As Exception
-
+            cMessageHeader = "Downloading"
+            cMessageText = "Error: " & ex.Message
+            ShowMessage(True)
         End Try
 
         Try
             DoProcessing()
 
         Catch ex As Exception
-
+            cMessageHeader = "Processing"
+            cMessageText = "Error: " & ex.Message
+            ShowMessage(True)
         End Try
 
         Me.Close()
@@ -161,6 +166,8 @@ Public Class frmDownload
         lblDwUrl.Text = ccDownloadFileName
         lblDwUrl.Refresh()
         System.Windows.Forms.Application.DoEvents()
+
+        lDownloaded = False
 
         Try
 
@@ -229,7 +236,7 @@ Public Class frmDownload
                 nDiv = byteSize / 1024
                 p = nDiv.ToString
 
-                ReDim buf(byteSize)
+                ReDim buf(If(byteSize > 0, byteSize, 65535))
 
                 nOffset = byteSize
                 nRead = 0
@@ -238,7 +245,7 @@ Public Class frmDownload
                 nTemp = 0
 
                 ProgBar.Value = 0
-                ProgBar.Maximum = byteSize
+                ProgBar.Maximum = Math.Max(byteSize, 0)
 
                 dNow = Now
                 dStartTime = Now
@@ -256,8 +263,8 @@ Public Class frmDownload
                         Exit While
                     End If
 
-                    nRead = resp.GetResponseStream.Read(buf, nTemp, nOffset)
-                    fs.Write(buf, nTemp, nRead)
+                    nRead = resp.GetResponseStream.Read(buf, 0, buf.Length)
+                    fs.Write(buf, 0, nRead)
 
                     intRead = nRead
                     nTemp = nTemp + nRead
@@ -266,7 +273,7 @@ Public Class frmDownload
 
                     nSize = nTemp
 
-                    If nSize > byteSize Then nSize = byteSize
+                    If nSize > ProgBar.Maximum Then nSize = ProgBar.Maximum
 
                     dNow = Now
 
@@ -274,10 +281,10 @@ Public Class frmDownload
 
                     If nDur > 0 Then
                         nSpd = (nTemp / nDur) / 1024
-                        nEst = ((byteSize - nTemp) / 1024) / nSpd
+                        nEst = If(nSpd > 0, ((byteSize - nTemp) / 1024) / nSpd, 0)
                         nDwn = nTemp / 1024
                         nTot = byteSize / 1024
-                        nPct = (nDwn / nTot) * 100
+                        nPct = If(nTot > 0, (nDwn / nTot) * 100, 0)
                     Else
                         nSpd = 0
                         nEst = 0
@@ -340,6 +347,7 @@ Public Class frmDownload
                     IO.File.Delete(ccDownloadFolder & "\" & ccDownloadFileName)
                     IO.File.Copy(ccDownloadFolder & "\__" & ccDownloadFileName, ccDownloadFolder & "\" & ccDownloadFileName)
                     IO.File.Delete(ccDownloadFolder & "\__" & ccDownloadFileName)
+                    lDownloaded = True
                 End If
 
             Catch ex
@@ -353,6 +361,11 @@ Public Class frmDownload
                 End If
 
                 ShowMessage(True)
+
+            Finally
+
+                If fs IsNot Nothing Then fs.Close()
+                If resp IsNot Nothing Then resp.Close()
 
             End Try
 
@@ -920,7 +933,7 @@ Public Class frmDownload
 
             DownloadFromServer(cUrl)
 
-            If lSystemCancelled = False Then
+            If lSystemCancelled = False AndAlso lDownloaded Then
 
                 cDwlSection = "[" & aDmodsToDownload(i).cModName & "]"
                 cDwlKey = aDmodsToDownload(i).cModVersion & aDmodsToDownload(i).cModComponent

@@ -38,6 +38,7 @@ Public Class frmInstallChoice
     End Sub
     Private Sub pInstallHelp_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles pInstallHelp.MouseEnter
         If cInstallHelp <> "" Then
+            If pInstallHelp.Image IsNot Nothing Then pInstallHelp.Image.Dispose()
             If IO.File.Exists(cDataFolder & "\" & cSystemFolder & "\" & cInstallHelp_I) Then
                 pInstallHelp.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cInstallHelp_I)
             Else
@@ -49,6 +50,7 @@ Public Class frmInstallChoice
 
     Private Sub pInstallHelp_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles pInstallHelp.MouseLeave
         If cInstallHelp <> "" Then
+            If pInstallHelp.Image IsNot Nothing Then pInstallHelp.Image.Dispose()
             If IO.File.Exists(cDataFolder & "\" & cSystemFolder & "\" & cInstallHelp_H) Then
                 pInstallHelp.Image = System.Drawing.Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cInstallHelp_H)
             Else

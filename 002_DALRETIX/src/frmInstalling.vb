@@ -33,7 +33,7 @@ Public Class frmInstalling
         Me.KeyPreview = True
         'colorize background (if any)
         If System.IO.File.Exists(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis) Then
-            Me.BackgroundImage = Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis2)
+            Me.BackgroundImage = Image.FromFile(cDataFolder & "\" & cSystemFolder & "\" & cBkbasis)
         Else
             Me.BackgroundImage = New Bitmap(GetEmbeddedResourceStream("DALRETIX." & cBkbasis))
         End If
@@ -110,10 +110,12 @@ Public Class frmInstalling
                     Case 0
                         'don't run it, but assign new future action
                     Case 1
-                        'run it
+                        'run it; a document opened in a program already running gives no process to wait for
                         Dim piPowerPoint As Process = Process.Start(cLaunch)
-                        piPowerPoint.WaitForExit()
-                        piPowerPoint.Close()
+                        If piPowerPoint IsNot Nothing Then
+                            piPowerPoint.WaitForExit()
+                            piPowerPoint.Close()
+                        End If
                         'assign new future action
                         'don't add to doneplay here... the play will keep doing it until the installation is marked "done"
                         'or the first time is marked "done"

@@ -148,16 +148,17 @@ Public Class frmInvest
         ' ** Let 'system' do one task off the queue..
         Application.DoEvents()
 
+        '   Define HttpWebResponce variable
+        Dim lHttpWebResponse As HttpWebResponse = Nothing
+        '   Defile FileStream variable
+        Dim lFileStream As FileStream = Nothing
+
         Try
 
             ' -------------------------------------------------------------------------------------------
             '   Define HttpWebRequest variable
             ' -------------------------------------------------------------------------------------------
             Dim lHttpWebRequest As HttpWebRequest
-            '   Define HttpWebResponce variable
-            Dim lHttpWebResponse As HttpWebResponse
-            '   Defile FileStream variable
-            Dim lFileStream As FileStream
 
             ' ----------------------------------------------------------------------------------------
             '   Declare an array to hold the bytes being streamed
@@ -182,8 +183,7 @@ Public Class frmInvest
 
             ' ----------------------------------------------------------------------------------------
             '   Declare a variable to hold
-            '       the position in the byte array where
-            '       to start putting the bytes that are 'next-up' to be downloaded
+            '       the number of bytes received so far
             ' ----------------------------------------------------------------------------------------
             Dim nPositionInByteArrayToPutNextStuff As Integer
 
@@ -266,9 +266,9 @@ Public Class frmInvest
 
 
             ' ----------------------------------------------------------------------------------------
-            '   Size the byte array to hold the content
+            '   Size the byte array to hold the content, or a block of it when the length is unknown
             ' ----------------------------------------------------------------------------------------
-            ReDim rgb(BytesTotal)
+            ReDim rgb(If(BytesTotal > 0, BytesTotal, 65535))
 
             ' ----------------------------------------------------------------------------------------
             '   Set starting values
@@ -287,7 +287,7 @@ Public Class frmInvest
             '   Set Values for the progress Bar
             ' ----------------------------------------------------------------------------------------
             ProgBar.Value = 0
-            ProgBar.Maximum = BytesTotal
+            ProgBar.Maximum = Math.Max(BytesTotal, 0)
 
             ' ----------------------------------------------------------------------------------------
             '   Initialize elapsed time
@@ -322,31 +322,28 @@ Public Class frmInvest
                 Else
 
                     ' ----------------------------------------------------------------------------------------
-                    '   Receive the bytes that are still to download from the internet
-                    '   and save them in rgb() array starting at byte position
+                    '   Receive the next bytes from the internet into the rgb() array
+                    '   and save them
                     ' ----------------------------------------------------------------------------------------
                     '
-                    BytesJustTransferred = lHttpWebResponse.GetResponseStream().Read(rgb, nPositionInByteArrayToPutNextStuff, BytesStillToDownload)
-                    lFileStream.Write(rgb, nPositionInByteArrayToPutNextStuff, BytesJustTransferred)
+                    BytesJustTransferred = lHttpWebResponse.GetResponseStream().Read(rgb, 0, rgb.Length)
+                    lFileStream.Write(rgb, 0, BytesJustTransferred)
 
                     BytesReceived = BytesJustTransferred
 
                     ' ----------------------------------------------------------------------------------------
-                    '   Keep track of the next start position
-                    '   in the byte array where to start
-                    '   the next downloading of bytes
+                    '   Keep track of the bytes received so far
                     ' ----------------------------------------------------------------------------------------
                     nPositionInByteArrayToPutNextStuff = nPositionInByteArrayToPutNextStuff + BytesJustTransferred
 
                     ' ----------------------------------------------------------------------------------------
                     '   Calculate how many bytes still have to be downloaded
-                    '   so the download loop will exit when all are downloaded
                     ' ----------------------------------------------------------------------------------------
                     BytesStillToDownload = BytesStillToDownload - BytesJustTransferred
                     BytesTransferredSoFar = nPositionInByteArrayToPutNextStuff
 
-                    If BytesTransferredSoFar > BytesTotal Then
-                        BytesTransferredSoFar = BytesTotal
+                    If BytesTransferredSoFar > ProgBar.Maximum Then
+                        BytesTransferredSoFar = ProgBar.Maximum
                     End If
 
                     ' ----------------------------------------------------------------------------------------
@@ -383,7 +380,7 @@ Public Class frmInvest
                         ' ----------------------------------------------------------------------------------------
                         'Calculate % done
                         ' ----------------------------------------------------------------------------------------
-                        nPercentDone = CInt((nKbTransfered / nKbTotal) * 100)
+                        nPercentDone = If(nKbTotal > 0, CInt((nKbTransfered / nKbTotal) * 100), 0)
 
                     Else
                         '--------------------------------------------------------
@@ -496,6 +493,9 @@ Public Class frmInvest
 
         Finally
 
+            If lFileStream IsNot Nothing Then lFileStream.Close()
+            If lHttpWebResponse IsNot Nothing Then lHttpWebResponse.Close()
+
             If File.Exists(ccDownloadFolder & "\" & "__" & ccDownloadFileName) Then
                 File.Delete(ccDownloadFolder & "\" & "__" & ccDownloadFileName)
             End If
@@ -531,7 +531,11 @@ Public Class frmInvest
                     Try
                         Process.Start(Helpers.cDataFolder & "\" & Helpers.cDownloadFolder & "\a2krt.exe")
                     Catch oExcept As Exception
-
+                        Helpers.cMessageHeader = "Investigation"
+                        Helpers.cMessageText = "Error: " & oExcept.Message
+                        Helpers.nMessagePict = Helpers.nPicError
+                        Helpers.nMessageMode = Helpers.nButOk
+                        Helpers.ShowMessage(True)
                     End Try
                 Else
                     Helpers.cMessageHeader = "Investigation"

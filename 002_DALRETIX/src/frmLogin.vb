@@ -70,24 +70,24 @@ Public Class frmLogin
 
                 Case cLogin
 
-                    If Me.txtLoginUserName.Text = "user" AndAlso Me.txtLoginPassword.Text = "user" Then
+                    If Me.txtLoginUserName.Text = "user" AndAlso PasswordFits(My.Settings.UserPassword) Then
                         lLoginOk = True ' ** general logon.
                         lAdministratorOk = False
                     End If
 
-                    If Me.txtLoginUserName.Text = "Admin" AndAlso Me.txtLoginPassword.Text = "MinuteManager" Then
+                    If Me.txtLoginUserName.Text = "Admin" AndAlso PasswordFits(My.Settings.AdminPassword) Then
                         lLoginOk = True
                         lAdministratorOk = True
                     End If
 
-                    If Me.txtLoginUserName.Text = "support" AndAlso Me.txtLoginPassword.Text = "" Then
+                    If Me.txtLoginUserName.Text = "support" AndAlso PasswordFits(My.Settings.SupportPassword) Then
                         lLoginOk = True
                         lAdministratorOk = True
                     End If
 
                 Case cAdministrator
 
-                    If Me.txtLoginUserName.Text = "Admin" AndAlso Me.txtLoginPassword.Text = "MinuteManager" Then
+                    If Me.txtLoginUserName.Text = "Admin" AndAlso PasswordFits(My.Settings.AdminPassword) Then
                         lLoginOk = True
                         lAdministratorOk = True
                     End If
@@ -102,6 +102,12 @@ Public Class frmLogin
         Me.Close()
 
     End Sub
+
+    ' The passwords are settings (DALRETIX.exe.config); an empty one lets no one in.
+    Private Function PasswordFits(ByVal cPassword As String) As Boolean
+        Return cPassword <> "" AndAlso Me.txtLoginPassword.Text = cPassword
+    End Function
+
     Protected Function GetEmbeddedResourceStream(ByVal ResourceName As String) As Stream
 
         Return Assembly.GetExecutingAssembly.GetManifestResourceStream(ResourceName)

@@ -315,7 +315,8 @@ Partial Public Class frmMain
                                 aLocalMenuInfo(y).__MenuDirty = True
                                 lModifiedMenuIni = True
                                 Exit For
-                            ElseIf CLng(aLocalMenuInfo(y)._tg1_code) <> CLng(sTg1Code) Then
+                            ElseIf CLng(aLocalMenuInfo(y)._tg1_code) < CLng(sTg1Code) Then
+                                aLocalMenuInfo(y).__MenuDirty = True
                                 lModifiedMenuIni = True
                                 Exit For
                             ElseIf CLng(aLocalMenuInfo(y)._tg2_code) < CLng(sTg2Code) Then

@@ -44,9 +44,17 @@ Partial Public Class frmMain
             lProc.Arguments = Helpers.ReturnParameter(LocA01Info._exe_value)
             ' Process.Start returns once the program has started and does not wait for it to exit.
             ' The wait cursor and disabled tiles therefore last only for the launch itself. If
-            ' Process.Start throws, for example because the file does not exist, the lines below
-            ' are skipped and the tiles stay disabled under the wait cursor.
-            System.Diagnostics.Process.Start(lProc)
+            ' Process.Start throws, for example because the file does not exist, the error is
+            ' shown and the tiles are still restored.
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -147,7 +155,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA02Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -237,7 +253,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA03Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -324,7 +348,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA04Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -411,7 +443,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA05Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -498,7 +538,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA06Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -585,7 +633,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA07Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -672,7 +728,15 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA08Info._exe_value)
-            System.Diagnostics.Process.Start(lProc)
+            Try
+                System.Diagnostics.Process.Start(lProc)
+            Catch ex As Exception
+                cMessageHeader = "Launch"
+                cMessageText = "Error: " & ex.Message
+                nMessagePict = nPicError
+                nMessageMode = nButOk
+                ShowMessage(True)
+            End Try
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()

@@ -137,7 +137,15 @@ Partial Public Class frmMain
 
                     ' Process.Start does not wait for the module to exit. The cursor and pictures
                     ' are restored as soon as the process has been started.
-                    System.Diagnostics.Process.Start(P)
+                    Try
+                        System.Diagnostics.Process.Start(P)
+                    Catch ex As Exception
+                        cMessageHeader = "Launch"
+                        cMessageText = "Error: " & ex.Message
+                        nMessagePict = nPicError
+                        nMessageMode = nButOk
+                        ShowMessage(True)
+                    End Try
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -255,7 +263,15 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA10Info._exe_value)
 
-                    System.Diagnostics.Process.Start(P)
+                    Try
+                        System.Diagnostics.Process.Start(P)
+                    Catch ex As Exception
+                        cMessageHeader = "Launch"
+                        cMessageText = "Error: " & ex.Message
+                        nMessagePict = nPicError
+                        nMessageMode = nButOk
+                        ShowMessage(True)
+                    End Try
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -373,7 +389,15 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA11Info._exe_value)
 
-                    System.Diagnostics.Process.Start(P)
+                    Try
+                        System.Diagnostics.Process.Start(P)
+                    Catch ex As Exception
+                        cMessageHeader = "Launch"
+                        cMessageText = "Error: " & ex.Message
+                        nMessagePict = nPicError
+                        nMessageMode = nButOk
+                        ShowMessage(True)
+                    End Try
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -491,7 +515,15 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA12Info._exe_value)
 
-                    System.Diagnostics.Process.Start(P)
+                    Try
+                        System.Diagnostics.Process.Start(P)
+                    Catch ex As Exception
+                        cMessageHeader = "Launch"
+                        cMessageText = "Error: " & ex.Message
+                        nMessagePict = nPicError
+                        nMessageMode = nButOk
+                        ShowMessage(True)
+                    End Try
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -606,7 +638,15 @@ Partial Public Class frmMain
         P.UseShellExecute = True
         P.FileName = str
 
-        System.Diagnostics.Process.Start(P)
+        Try
+            System.Diagnostics.Process.Start(P)
+        Catch ex As Exception
+            cMessageHeader = "Launch"
+            cMessageText = "Error: " & ex.Message
+            nMessagePict = nPicError
+            nMessageMode = nButOk
+            ShowMessage(True)
+        End Try
 
         Me.Cursor = Cursors.Default
         Me.Refresh()

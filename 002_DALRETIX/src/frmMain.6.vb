@@ -274,9 +274,8 @@ Partial Public Class frmMain
     Private Sub pbM06_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles pbM06.Click
         If LocBt06.cStatus = "active" Then
             Dim nowstring As String = ""
-            ' "hh" is the 12-hour clock with no AM/PM marker, so 01:30 and 13:30 both appear as
-            ' "01:30" in the mail.
-            nowstring = Format(Now, "dd-MM-yyyy hh:mm")
+            ' "HH" is the 24-hour clock, so 01:30 and 13:30 stay apart in the mail.
+            nowstring = Format(Now, "dd-MM-yyyy HH:mm")
 
             Dim ccSubject As String = ""
             ccSubject += "DALRETIX Loader / customer " & LocCusInfo.cusName
@@ -537,9 +536,17 @@ Partial Public Class frmMain
         filestartinfo.FileName = ccLink
         filestartinfo.Arguments = ReturnParameter(ccModuleInfo._exe_value)
         ' Process.Start returns once the process has started and does not wait for it to exit. The
-        ' wait cursor therefore lasts only for the start itself. If the start throws, the restore
-        ' steps below never run, so the cursor stays on wait and the pictures stay disabled.
-        System.Diagnostics.Process.Start(filestartinfo)
+        ' wait cursor therefore lasts only for the start itself. If the start throws, the error is
+        ' shown and the restore steps below still run.
+        Try
+            System.Diagnostics.Process.Start(filestartinfo)
+        Catch ex As Exception
+            cMessageHeader = "Launch"
+            cMessageText = "Error: " & ex.Message
+            nMessagePict = nPicError
+            nMessageMode = nButOk
+            ShowMessage(True)
+        End Try
 
         'Restore
         Me.Cursor = Cursors.Default

@@ -439,6 +439,8 @@ Partial Public Class frmMain
                                                     sSize = aCusDmods(ListItem).cTg5_Size
                                                     sDwlValue = aCusDmods(ListItem).cTg5_Value
                                                     sFolder = aCusDmods(ListItem).cFolder
+                                                Case Else
+                                                    sDwlValue = ""
                                             End Select
 
                                             ' An empty value or "NA" means this part is not
@@ -724,6 +726,9 @@ Partial Public Class frmMain
                                                     sSize = aDmods(ListItem).cTg5_Size
                                                     sDwlValue = aDmods(ListItem).cTg5_Value
                                                     sFolder = aDmods(ListItem).cFolder
+
+                                                Case Else
+                                                    sDwlValue = ""
 
                                             End Select
 

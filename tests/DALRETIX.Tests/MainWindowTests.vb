@@ -78,6 +78,15 @@ Public Class MainWindowTests
             RaiseOn(frm.pbA09, "MouseEnter")
             Assert.True(frm.lblNotInstalled.Visible)
             Assert.Equal(H.cNotInstalled, frm.lblNotInstalled.Text)
+            ' An installed module whose program has gone: the error is shown and the tiles come back.
+            Dim cGone As String = SetModule(frm, "[A03]", "MODG")
+            File.Delete(cGone & "/moda.exe")
+            Using d As New DialogAnswers()
+                ClickOn(frm.pbA03)
+                Assert.StartsWith("Error:", Assert.Single(d.Messages))
+            End Using
+            Assert.True(frm.pbA01.Enabled)
+            Assert.Equal(Cursors.Default, frm.Cursor)
         Finally
             CloseMainWindow()
         End Try
@@ -153,7 +162,8 @@ Public Class MainWindowTests
 
     ''' <summary>
     ''' Mail and the company site hand their address to the shell; this machine has no opener, so
-    ''' the site stops at that call. Help, with no PDF documentation, starts the quick start.
+    ''' the site's start fails, and the error is shown. Help, with no PDF documentation, starts the
+    ''' quick start.
     ''' </summary>
     <Fact>
     Public Sub MailCompanyAndHelp_GoAsFarAsTheShellOrStartTheQuickStart()
@@ -165,8 +175,11 @@ Public Class MainWindowTests
             ClickOn(frm.pbM06)
             ClickOn(frm.pbM07)
             Assert.Equal("DALRETIX_QuickStart.exe", LoggedRun(cQuickStart))
-            Dim ex As Exception = Assert.ThrowsAny(Of TargetInvocationException)(Sub() ClickOn(frm.pbCompany))
-            Assert.Contains("Process.Start", ex.InnerException.StackTrace)
+            Using d As New DialogAnswers()
+                ClickOn(frm.pbCompany)
+                Assert.StartsWith("Error:", Assert.Single(d.Messages))
+            End Using
+            Assert.True(frm.pbA01.Enabled)
         Finally
             CloseMainWindow()
             Directory.Delete(Path.GetDirectoryName(cQuickStart), True)

@@ -21,6 +21,20 @@ Public Class ServerTests
         Dim lCheckRefused As Boolean = False
         Dim lFieldsLeft As Boolean = False
         Try
+            ' The general login: neither the support name with no password nor "user" lets anyone in.
+            H.cLoginHeader = H.cLogin
+            For Each cUser As String In {"support", "user"}
+                Using d As New DialogAnswers()
+                    d.Answer("frmLogin", Sub(f)
+                                             Dim l As frmLogin = CType(f, frmLogin)
+                                             l.txtLoginUserName.Text = cUser
+                                             l.txtLoginPassword.Text = If(cUser = "user", "user", "")
+                                             l.btnLoginOk.PerformClick()
+                                         End Sub)
+                    H.ShowLogin()
+                End Using
+                Assert.False(H.lLoginOk, cUser)
+            Next
             Using d As New DialogAnswers()
                 d.Answer("frmLogin", Sub(f)
                                          Dim l As frmLogin = CType(f, frmLogin)
@@ -148,6 +162,27 @@ Public Class ServerTests
     End Sub
 
     <Fact>
+    Public Sub Download_AFileTheServerLacksIsReportedAndStaysToDownload()
+        Dim frm As frmMain = StartMainWindow(True)
+        Dim cServed As String = ServedProgram("moda_setup.exe")
+        File.Move(cServed, cServed & ".away")
+        Try
+            Using d As New DialogAnswers()
+                d.Answer("frmDownload", Sub(f) CType(f, frmDownload).btnStart.PerformClick())
+                d.Answer("frmInstalling", Sub(f) CType(f, frmInstalling).btnStart.PerformClick())
+                d.Answer("frmInstallChoice", Sub(f) CType(f, frmInstallChoice).btnSkipNow.PerformClick())
+                ClickOn(frm.pbM01)
+                Assert.Contains(d.Messages, Function(m) m.StartsWith("Error:") AndAlso m.Contains("404"))
+            End Using
+            Assert.False(DataFile("Downloads", "moda_setup.exe"))
+            Assert.Equal("0030", DwlAction("[MODA]", "0001_app"))
+        Finally
+            File.Move(cServed & ".away", cServed)
+            CloseMainWindow()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub Proxy_SavedReadAtTheNextStartAndUsedByTheFeeds()
         Dim frm As frmMain = StartMainWindow()
         Try
@@ -187,10 +222,13 @@ Public Class ServerTests
             Using d As New DialogAnswers()
                 d.Answer("frmInvest", Sub(f)
                                           Dim i As frmInvest = CType(f, frmInvest)
-                                          i.btn01.PerformClick()
-                                          cButton = i.btn01.Text
-                                          i.btn01.PerformClick()
-                                          i.btnCancel.PerformClick()
+                                          Try
+                                              i.btn01.PerformClick()
+                                              cButton = i.btn01.Text
+                                              i.btn01.PerformClick()
+                                          Finally
+                                              i.btnCancel.PerformClick()
+                                          End Try
                                       End Sub)
                 ClickOn(frm.pbM05)
                 Assert.Empty(d.Messages)
@@ -221,6 +259,7 @@ Public Class ServerTests
             H.nDmodsOnServer = 0 : ReDim H.aDmodsOnServer(0)
             Using d As New DialogAnswers()
                 CallPrivate(frm, "GetModuleDownloads", "http://www.vendor.example/downloads/rss/missing.xml")
+                Assert.Equal("", New RSSConnectionChannel("http://www.vendor.example/downloads/rss/missing.xml").Title)
                 Assert.False(CallPrivate(frm, "CheckCreateDwlFile"))
                 Assert.False(CallPrivate(frm, "PopulateRawToDoList"))
                 Assert.False(CallPrivate(frm, "CheckUpdatePrgFile"))

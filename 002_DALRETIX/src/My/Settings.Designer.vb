@@ -43,6 +43,27 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("MinuteManager")> _
+        Public ReadOnly Property AdminPassword() As String
+            Get
+                Return CType(Me("AdminPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property UserPassword() As String
+            Get
+                Return CType(Me("UserPassword"), String)
+            End Get
+        End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), Global.System.Configuration.DefaultSettingValueAttribute("")> _
+        Public ReadOnly Property SupportPassword() As String
+            Get
+                Return CType(Me("SupportPassword"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
