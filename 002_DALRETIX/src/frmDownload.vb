@@ -184,7 +184,6 @@ Public Class frmDownload
             Dim nTot As Integer
             Dim nPct As Integer
 
-            Dim nOffset As Integer
             Dim nRead As Integer
             Dim nSize As Integer
             Dim nTemp As Integer
@@ -238,7 +237,6 @@ Public Class frmDownload
 
                 ReDim buf(If(byteSize > 0, byteSize, 65535))
 
-                nOffset = byteSize
                 nRead = 0
                 intRead = 1
                 nSize = 0
@@ -268,8 +266,6 @@ Public Class frmDownload
 
                     intRead = nRead
                     nTemp = nTemp + nRead
-
-                    nOffset = nOffset - nRead
 
                     nSize = nTemp
 

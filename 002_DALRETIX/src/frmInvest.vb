@@ -169,11 +169,9 @@ Public Class frmInvest
             ' ----------------------------------------------------------------------------------------
             '   Declare a variable to hold
             '       (1) The total number of bytes in the file
-            '       (2) the number of bytes that still have to be downloaded
-            '       (3) the bytes that have been received so far
+            '       (2) the bytes that have been received so far
             ' ----------------------------------------------------------------------------------------
             Dim BytesTotal As Integer
-            Dim BytesStillToDownload As Integer
             Dim BytesReceived As Integer
             Dim BytesTransferredSoFar As Integer
             Dim BytesJustTransferred As Integer
@@ -275,7 +273,6 @@ Public Class frmInvest
             '   so the following loop will go while at least one
             '   byte is received.
             ' ----------------------------------------------------------------------------------------
-            BytesStillToDownload = BytesTotal
             BytesReceived = 0
 
             BytesJustTransferred = 1
@@ -336,10 +333,6 @@ Public Class frmInvest
                     ' ----------------------------------------------------------------------------------------
                     nPositionInByteArrayToPutNextStuff = nPositionInByteArrayToPutNextStuff + BytesJustTransferred
 
-                    ' ----------------------------------------------------------------------------------------
-                    '   Calculate how many bytes still have to be downloaded
-                    ' ----------------------------------------------------------------------------------------
-                    BytesStillToDownload = BytesStillToDownload - BytesJustTransferred
                     BytesTransferredSoFar = nPositionInByteArrayToPutNextStuff
 
                     If BytesTransferredSoFar > ProgBar.Maximum Then

@@ -46,15 +46,7 @@ Partial Public Class frmMain
             ' The wait cursor and disabled tiles therefore last only for the launch itself. If
             ' Process.Start throws, for example because the file does not exist, the error is
             ' shown and the tiles are still restored.
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -155,15 +147,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA02Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -253,15 +237,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA03Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -348,15 +324,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA04Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -443,15 +411,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA05Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -538,15 +498,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA06Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -633,15 +585,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA07Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()
@@ -728,15 +672,7 @@ Partial Public Class frmMain
             lProc.UseShellExecute = True
             lProc.FileName = lExe
             lProc.Arguments = Helpers.ReturnParameter(LocA08Info._exe_value)
-            Try
-                System.Diagnostics.Process.Start(lProc)
-            Catch ex As Exception
-                cMessageHeader = "Launch"
-                cMessageText = "Error: " & ex.Message
-                nMessagePict = nPicError
-                nMessageMode = nButOk
-                ShowMessage(True)
-            End Try
+            StartOrShowError(lProc)
             Me.Cursor = System.Windows.Forms.Cursors.Default
             Me.Refresh()
             Call EnablePictures()

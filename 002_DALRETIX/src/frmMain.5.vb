@@ -137,15 +137,7 @@ Partial Public Class frmMain
 
                     ' Process.Start does not wait for the module to exit. The cursor and pictures
                     ' are restored as soon as the process has been started.
-                    Try
-                        System.Diagnostics.Process.Start(P)
-                    Catch ex As Exception
-                        cMessageHeader = "Launch"
-                        cMessageText = "Error: " & ex.Message
-                        nMessagePict = nPicError
-                        nMessageMode = nButOk
-                        ShowMessage(True)
-                    End Try
+                    StartOrShowError(P)
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -263,15 +255,7 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA10Info._exe_value)
 
-                    Try
-                        System.Diagnostics.Process.Start(P)
-                    Catch ex As Exception
-                        cMessageHeader = "Launch"
-                        cMessageText = "Error: " & ex.Message
-                        nMessagePict = nPicError
-                        nMessageMode = nButOk
-                        ShowMessage(True)
-                    End Try
+                    StartOrShowError(P)
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -389,15 +373,7 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA11Info._exe_value)
 
-                    Try
-                        System.Diagnostics.Process.Start(P)
-                    Catch ex As Exception
-                        cMessageHeader = "Launch"
-                        cMessageText = "Error: " & ex.Message
-                        nMessagePict = nPicError
-                        nMessageMode = nButOk
-                        ShowMessage(True)
-                    End Try
+                    StartOrShowError(P)
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -515,15 +491,7 @@ Partial Public Class frmMain
                     P.FileName = str
                     P.Arguments = ReturnParameter(LocA12Info._exe_value)
 
-                    Try
-                        System.Diagnostics.Process.Start(P)
-                    Catch ex As Exception
-                        cMessageHeader = "Launch"
-                        cMessageText = "Error: " & ex.Message
-                        nMessagePict = nPicError
-                        nMessageMode = nButOk
-                        ShowMessage(True)
-                    End Try
+                    StartOrShowError(P)
 
                     Me.Cursor = Cursors.Default
                     Me.Refresh()
@@ -638,15 +606,7 @@ Partial Public Class frmMain
         P.UseShellExecute = True
         P.FileName = str
 
-        Try
-            System.Diagnostics.Process.Start(P)
-        Catch ex As Exception
-            cMessageHeader = "Launch"
-            cMessageText = "Error: " & ex.Message
-            nMessagePict = nPicError
-            nMessageMode = nButOk
-            ShowMessage(True)
-        End Try
+        StartOrShowError(P)
 
         Me.Cursor = Cursors.Default
         Me.Refresh()

@@ -538,8 +538,22 @@ Partial Public Class frmMain
         ' Process.Start returns once the process has started and does not wait for it to exit. The
         ' wait cursor therefore lasts only for the start itself. If the start throws, the error is
         ' shown and the restore steps below still run.
+        StartOrShowError(filestartinfo)
+
+        'Restore
+        Me.Cursor = Cursors.Default
+        Me.Refresh()
+        'Show module icons
+        EnablePictures()
+    End Sub
+
+    ''' <summary>
+    ''' Starts a module, installer or site; a start that fails is shown as an error, so the caller
+    ''' still restores the cursor and the pictures.
+    ''' </summary>
+    Private Sub StartOrShowError(ByVal P As ProcessStartInfo)
         Try
-            System.Diagnostics.Process.Start(filestartinfo)
+            System.Diagnostics.Process.Start(P)
         Catch ex As Exception
             cMessageHeader = "Launch"
             cMessageText = "Error: " & ex.Message
@@ -547,12 +561,6 @@ Partial Public Class frmMain
             nMessageMode = nButOk
             ShowMessage(True)
         End Try
-
-        'Restore
-        Me.Cursor = Cursors.Default
-        Me.Refresh()
-        'Show module icons
-        EnablePictures()
     End Sub
 #End Region
 
