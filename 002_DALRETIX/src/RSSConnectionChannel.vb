@@ -82,8 +82,6 @@ skipIt:
 
             xmlDoc.Load(xmlStream)
 
-            response.Close()
-
             nodes = xmlDoc.SelectNodes(node)
         Catch ex As Exception
 

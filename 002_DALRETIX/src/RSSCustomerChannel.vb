@@ -440,8 +440,6 @@ skipIt:
 
                 xmlDoc.Load(xmlStream)
 
-                response.Close()
-
                 ' node is an XPath relative to the document root, so "rss/channel/item" selects
                 ' every item under the channel.
                 nodes = xmlDoc.SelectNodes(node)

@@ -174,7 +174,6 @@ Public Class RSSDownloadChannel
             xmlDoc.XmlResolver = Nothing
             fWebRequestCreateXML = "ok"
             xmlDoc.Load(xmlStream)
-            feedResponse.Close()
             fWebRequestLoadXML = "ok"
             ' The XPath is relative to the document root. No match gives an empty list, not
             ' Nothing.

@@ -301,8 +301,6 @@ Public Class frmDownload
 
                 End While
 
-                resp.Close()
-
                 If lSystemCancelled Then
 
                     lblProgress.Text = "Download cancelled"
