@@ -76,7 +76,9 @@ Friend Module TestApp
     Friend Function LoggedRun(ByVal cProgram As String) As String
         Dim cLog As String = cProgram.Replace("\", "/") & ".log"
         For i As Integer = 1 To 50
-            If File.Exists(cLog) Then Return File.ReadAllText(cLog).Trim()
+            ' The file can exist a moment before its line is written.
+            Dim cLine As String = If(File.Exists(cLog), File.ReadAllText(cLog).Trim(), "")
+            If cLine <> "" Then Return cLine
             Threading.Thread.Sleep(100)
         Next
         Return Nothing
