@@ -5,10 +5,10 @@
 # when the program closes.
 set -u
 cd "$(dirname "$0")"
-dotnet build 002_DALRETIX/src/DALRETIX.vbproj -nologo -v q || exit 1
+dotnet build DALRETIX/src/DALRETIX.vbproj -nologo -v q || exit 1
 dotnet build stubs/ProgramStandIn -nologo -v q || exit 1
-mkdir -p 002_DALRETIX/src/bin/Debug/net48/System
-cp stubs/ProgramStandIn/bin/Debug/net48/ProgramStandIn.exe 002_DALRETIX/src/bin/Debug/net48/System/DALRETIX_QuickStart.exe
+mkdir -p DALRETIX/src/bin/Debug/net48/System
+cp stubs/ProgramStandIn/bin/Debug/net48/ProgramStandIn.exe DALRETIX/src/bin/Debug/net48/System/DALRETIX_QuickStart.exe
 nginx -p "$PWD/stubs/feedserver" -c nginx.conf &
 FEEDSERVER=$!
 export MONO_IOMAP=all
@@ -16,8 +16,8 @@ export ALLUSERSPROFILE="${ALLUSERSPROFILE:-$HOME/.dalretix}"
 export http_proxy=http://127.0.0.1:8089
 mkdir -p "$ALLUSERSPROFILE"
 if [ -n "${DISPLAY:-}" ]; then
-    mono 002_DALRETIX/src/bin/Debug/net48/DALRETIX.exe
+    mono DALRETIX/src/bin/Debug/net48/DALRETIX.exe
 else
-    xvfb-run -a mono 002_DALRETIX/src/bin/Debug/net48/DALRETIX.exe
+    xvfb-run -a mono DALRETIX/src/bin/Debug/net48/DALRETIX.exe
 fi
 kill "$FEEDSERVER"

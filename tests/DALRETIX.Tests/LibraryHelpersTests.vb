@@ -1,6 +1,6 @@
 Imports LibHelpers = Update_Loaderv2_001.Helpers
 
-' The helpers module of 001_UpdateLoaderv2001.
+' The helpers module of UpdateLoaderv2001.
 Public Class LibraryHelpersTests
 
     <Fact>
