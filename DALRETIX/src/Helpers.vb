@@ -928,15 +928,15 @@ L0:
         Dim [cDate] As String = ""
         Dim cChecksum As String = ""
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
         '
         [cDate] = Format(Now(), cNowFormat)
         cChecksum = Format(DateAdd("m", 1, Now()), "ddmmyy")
 
         If Not File.Exists(cIniFileName) Then
             '-----------------------------' create the file
-            fsustatuskey = New FileStream(cIniFileName, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cIniFileName, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
             sw.BaseStream.Seek(0, SeekOrigin.End)
             '
             Try
@@ -1013,9 +1013,9 @@ L0:
                 bIniInitialised = False
             End Try
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         Else
             bIniInitialised = True
         End If
@@ -1029,12 +1029,12 @@ L0:
         '
         Dim lFileLoad As Boolean = False
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
         '
         If Not File.Exists(cDwlFileName) Then
             '-----------------------------
-            fsustatuskey = New FileStream(cDwlFileName, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cDwlFileName, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
             Try
 
                 sw.BaseStream.Seek(0, SeekOrigin.End)
@@ -1048,9 +1048,9 @@ L0:
                 lFileLoad = False
             End Try
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         Else
             lFileLoad = True
         End If
@@ -1084,8 +1084,8 @@ L0:
             End If
             System.Windows.Forms.Application.DoEvents()
             '
-            Dim fsustatuskey As New FileStream(cCustomerInfoFile, FileMode.Create, FileAccess.Write)
-            Dim sw As New StreamWriter(fsustatuskey)
+            Dim fs As New FileStream(cCustomerInfoFile, FileMode.Create, FileAccess.Write)
+            Dim sw As New StreamWriter(fs)
             Try
                 sw.BaseStream.Seek(0, SeekOrigin.End)
                 sw.WriteLine(Encryption.Encrypt(aECusInfo.eCusName, cSeedDefault))
@@ -1099,9 +1099,9 @@ L0:
                 bReadIniOk = False
             End Try
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         End If
 
         Return bReadIniOk
@@ -1251,12 +1251,12 @@ L0:
 
         Dim lFileLoad As Boolean = False
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
 
         If Not File.Exists(cFile) Then
             '-----------------------------
-            fsustatuskey = New FileStream(cFile, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cFile, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
             sw.BaseStream.Seek(0, SeekOrigin.End)
             '
             Try
@@ -1270,9 +1270,9 @@ L0:
                 sw.WriteLine("SQL2005MANAGER=C:\Program Files\Microsoft SQL Server\90\Tools\Binn\VSShell\Common7\IDE")
                 sw.Close()
                 sw.Dispose()
-                fsustatuskey.Dispose()
+                fs.Dispose()
                 sw = Nothing
-                fsustatuskey = Nothing
+                fs = Nothing
                 ' update mnu2 file
                 UpdateMnu2FromMnu(LocA01Info)
                 UpdateMnu2FromMnu(LocA02Info)
@@ -1411,12 +1411,12 @@ L0:
         '
         Dim bCreateOk As Boolean = False
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
 
         If Not File.Exists(cFile) Then
             '-----------------------------
-            fsustatuskey = New FileStream(cFile, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cFile, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
             sw.BaseStream.Seek(0, SeekOrigin.End)
             Try
                 sw.WriteLine("[Email]")
@@ -1441,9 +1441,9 @@ L0:
             End Try
             sw.Close()
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         Else
             bCreateOk = True
         End If
@@ -1457,7 +1457,7 @@ L0:
         '
         Dim lFileCreated As Boolean = False
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
         Dim lAllGood As Boolean = False
         Dim [cDate] As String = ""
         '
@@ -1465,8 +1465,8 @@ L0:
         '
         If Not File.Exists(cFile) Then
             '-----------------------------
-            fsustatuskey = New FileStream(cFile, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cFile, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
             sw.BaseStream.Seek(0, SeekOrigin.End)
             '
             Try
@@ -1528,9 +1528,9 @@ L0:
             End Try
             sw.Close()
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         Else
             lFileCreated = True
         End If
@@ -1550,8 +1550,8 @@ L0:
                     File.Delete(cFile)
                 End If
                 '
-                Dim fsustatuskey As New FileStream(cFile, FileMode.Create, FileAccess.Write)
-                Dim sw As New StreamWriter(fsustatuskey)
+                Dim fs As New FileStream(cFile, FileMode.Create, FileAccess.Write)
+                Dim sw As New StreamWriter(fs)
                 sw.BaseStream.Seek(0, SeekOrigin.End)
                 sw.WriteLine(DALRETIX.Encryption.Encrypt(CusInfo.Title, cSeedDefault))
                 sw.WriteLine(DALRETIX.Encryption.Encrypt(CusInfo.pCode, cSeedDefault))
@@ -1601,12 +1601,12 @@ L0:
 
         Dim lFileLoad As Boolean = False
         Dim sw As StreamWriter
-        Dim fsustatuskey As FileStream
+        Dim fs As FileStream
 
         If Not File.Exists(cFile) Then
             '-----------------------------
-            fsustatuskey = New FileStream(cFile, FileMode.Create, FileAccess.Write)
-            sw = New StreamWriter(fsustatuskey)
+            fs = New FileStream(cFile, FileMode.Create, FileAccess.Write)
+            sw = New StreamWriter(fs)
 
             Try
                 sw.BaseStream.Seek(0, SeekOrigin.End)
@@ -1620,9 +1620,9 @@ L0:
                 lFileLoad = False
             End Try
             sw.Dispose()
-            fsustatuskey.Dispose()
+            fs.Dispose()
             sw = Nothing
-            fsustatuskey = Nothing
+            fs = Nothing
         Else
             lFileLoad = True
         End If
@@ -3053,21 +3053,19 @@ L0:
         ' read it a node type getting the latest version of a given module
         Dim NN As Integer = 0
         Dim mCount As Integer = 0
-        Dim IntValthis As Integer = 0
-        Dim IntValthat As Integer = 0
+        Dim nVersion As Integer = 0
+        Dim nLatestVersion As Integer = 0
         '
         Dim cString As String = ""
         Dim cVersion As String = ""
         Dim cModPart As String = ""
         Dim cSection2 As String = ""
-        Dim cDeligator As String = ""
         Dim lIsOk As Boolean
         '
         cString = ""
         cVersion = ""
         cModPart = ""
         cSection2 = ""
-        cDeligator = "'"
         lIsOk = False
 
         For NN = 1 To Dwl.SectionCount
@@ -3079,10 +3077,10 @@ L0:
                     End If
                     cVersion = Mid(cString, 1, 4)
                     cModPart = Mid(cString, 5, 4)
-                    IntValthis = CInt(cVersion)
+                    nVersion = CInt(cVersion)
                     If cModPart = cModulePart Then
-                        If IntValthis >= IntValthat Then
-                            IntValthat = IntValthis
+                        If nVersion >= nLatestVersion Then
+                            nLatestVersion = nVersion
                             cSection2 = cString
                             lIsOk = True
                         End If

@@ -111,10 +111,10 @@ Public Class frmInstalling
                         'don't run it, but assign new future action
                     Case 1
                         'run it; a document opened in a program already running gives no process to wait for
-                        Dim piPowerPoint As Process = Process.Start(cLaunch)
-                        If piPowerPoint IsNot Nothing Then
-                            piPowerPoint.WaitForExit()
-                            piPowerPoint.Close()
+                        Dim pLaunch As Process = Process.Start(cLaunch)
+                        If pLaunch IsNot Nothing Then
+                            pLaunch.WaitForExit()
+                            pLaunch.Close()
                         End If
                         'assign new future action
                         'don't add to doneplay here... the play will keep doing it until the installation is marked "done"

@@ -146,7 +146,7 @@ Partial Module Helpers
         Dim n As Integer = 0
         Dim cLeft As String = ""
         Dim cRight As String = ""
-        Dim cStrLyft As String = ""
+        Dim cField As String = ""
         Dim cTempString As String = ""
 
         Try
@@ -165,14 +165,14 @@ Partial Module Helpers
                     cLeft = Mid(cString, 1, InStr(1, cString, cDelim) - 1)
                     cRight = Mid(cString, InStr(1, cString, cDelim) + 1)
                     cString = cRight
-                    cStrLyft = cLeft
+                    cField = cLeft
                 Else
-                    cStrLyft = cString
+                    cField = cString
                     Exit For
                 End If
             Next
 
-            cTempString = cStrLyft
+            cTempString = cField
 
         Catch ex As Exception
             cTempString = ""
