@@ -98,7 +98,7 @@ Module Helpers
     Public nPicError As Integer = 3
     Public nPicSupport As Integer = 4
     '
-    Public nMessageMode As Integer = "0"
+    Public nMessageMode As Integer = 0
     Public nButNo As Integer = 0
     Public nButOk As Integer = 1
     Public nButOkCancel As Integer = 2
@@ -2200,26 +2200,24 @@ L7:     Next
         Dim cSearchCritBig As String = ""
         Dim cSearchCritSmall As String = ""
         '
-        Dim cModOrder As Object = ""
-        Dim cModName As Object = ""
-        Dim cModComponent As Object = ""
-        Dim cModVersion As Object = ""
-        Dim cModInstallOrder As Object = ""
-        Dim cModMenuSlot As Object = ""
-        Dim cModValue As Object = ""
-        Dim cModFolder As Object = ""
-        Dim cModAction1 As Object = ""
-        Dim cModAction2 As Object = ""
-        Dim cModDisplay As Object = ""
-        Dim cModInstall As Object = ""
-        Dim cModLaunchPath As Object = ""
-        Dim cModRequired As Object = ""
-        Dim cModSize As Object = ""
-        Dim cModTag1 As Object = ""
-        Dim cModTag2 As Object = ""
-        Dim cModTag3 As Object = ""
-        Dim cModTag4 As Object = ""
-        Dim cModTag5 As Object = ""
+        Dim cModOrder As String = ""
+        Dim cModName As String = ""
+        Dim cModComponent As String = ""
+        Dim cModVersion As String = ""
+        Dim cModInstallOrder As String = ""
+        Dim cModMenuSlot As String = ""
+        Dim cModValue As String = ""
+        Dim cModAction1 As String = ""
+        Dim cModAction2 As String = ""
+        Dim cModDisplay As String = ""
+        Dim cModInstall As String = ""
+        Dim cModLaunchPath As String = ""
+        Dim cModRequired As String = ""
+        Dim cModTag1 As String = ""
+        Dim cModTag2 As String = ""
+        Dim cModTag3 As String = ""
+        Dim cModTag4 As String = ""
+        Dim cModTag5 As String = ""
         Dim cSection As String = ""
         Dim lOk As Boolean = False
         '
@@ -2230,7 +2228,7 @@ L7:     Next
         ReDim aDmodsToProcess(nDmodsToProcess)
         ' section
         For NN As Integer = 1 To Dwl.SectionCount
-            cSection = Dwl.SectionName(NN).ToString
+            cSection = Dwl.SectionName(NN)
             If cSection = "[Downloads]" Then
                 GoTo L7
             End If
@@ -2240,8 +2238,8 @@ L7:     Next
                 cLaunchPath = ""
                 cModMenuSlot2 = ""
                 '
-                cDwlKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN).ToString, mCount)
-                cDwlString = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(NN).ToString, cDwlKey, "")
+                cDwlKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN), mCount)
+                cDwlString = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(NN), cDwlKey, "")
                 ' found something
                 If cDwlString = "" Then
                     GoTo L1
@@ -2283,12 +2281,12 @@ L4:             If lOk Then
                     cModVersion = Mid(cDwlKey, 1, 4)
                     cModAction1 = cParseString(cDwlString, 1, "|")
                     cModAction2 = cParseString(cDwlString, 2, "|")
-                    cModInstallOrder = PrgGetItem(cSection, CStr(cModComponent), 3)
-                    cModDisplay = PrgGetItem(cSection, CStr(cModComponent), 4)
-                    cModInstall = PrgGetItem(cSection, CStr(cModComponent), 5)
-                    cModRequired = PrgGetItem(cSection, CStr(cModComponent), 6)
+                    cModInstallOrder = PrgGetItem(cSection, cModComponent, 3)
+                    cModDisplay = PrgGetItem(cSection, cModComponent, 4)
+                    cModInstall = PrgGetItem(cSection, cModComponent, 5)
+                    cModRequired = PrgGetItem(cSection, cModComponent, 6)
                     cModValue = cParseString(cDwlString, 5, "|")
-                    cModLaunchPath = PrgGetItem(cSection, CStr(cModComponent), 8)
+                    cModLaunchPath = PrgGetItem(cSection, cModComponent, 8)
 
                     cModTag1 = cLaunchPath
                     cModTag2 = ""
@@ -2300,27 +2298,27 @@ L4:             If lOk Then
                         ReDim Preserve aDmodsToProcess(nDmodsToProcess)
                     End If
 
-                    aDmodsToProcess(nDmodsToProcess).cModOrder = CStr(cModOrder)
-                    aDmodsToProcess(nDmodsToProcess).cMenuSlot = CStr(cModMenuSlot)
-                    aDmodsToProcess(nDmodsToProcess).cMenuSlot2 = CStr(cModMenuSlot2)
+                    aDmodsToProcess(nDmodsToProcess).cModOrder = cModOrder
+                    aDmodsToProcess(nDmodsToProcess).cMenuSlot = cModMenuSlot
+                    aDmodsToProcess(nDmodsToProcess).cMenuSlot2 = cModMenuSlot2
 
-                    aDmodsToProcess(nDmodsToProcess).cModName = CStr(cModName)
-                    aDmodsToProcess(nDmodsToProcess).cModComponent = CStr(cModComponent)
-                    aDmodsToProcess(nDmodsToProcess).cModVersion = CStr(cModVersion)
-                    aDmodsToProcess(nDmodsToProcess).cModAction1 = CStr(cModAction1)
-                    aDmodsToProcess(nDmodsToProcess).cModAction2 = CStr(cModAction2)
-                    aDmodsToProcess(nDmodsToProcess).cModDisplay = CStr(cModInstallOrder)
-                    aDmodsToProcess(nDmodsToProcess).cModInstall = CStr(cModDisplay)
-                    aDmodsToProcess(nDmodsToProcess).cModRequired = CStr(cModInstall)
-                    aDmodsToProcess(nDmodsToProcess).cModSize = CStr(cModRequired)
-                    aDmodsToProcess(nDmodsToProcess).cModValue = CStr(cModValue)
-                    aDmodsToProcess(nDmodsToProcess).cModFolder = CStr(cModLaunchPath)
+                    aDmodsToProcess(nDmodsToProcess).cModName = cModName
+                    aDmodsToProcess(nDmodsToProcess).cModComponent = cModComponent
+                    aDmodsToProcess(nDmodsToProcess).cModVersion = cModVersion
+                    aDmodsToProcess(nDmodsToProcess).cModAction1 = cModAction1
+                    aDmodsToProcess(nDmodsToProcess).cModAction2 = cModAction2
+                    aDmodsToProcess(nDmodsToProcess).cModDisplay = cModInstallOrder
+                    aDmodsToProcess(nDmodsToProcess).cModInstall = cModDisplay
+                    aDmodsToProcess(nDmodsToProcess).cModRequired = cModInstall
+                    aDmodsToProcess(nDmodsToProcess).cModSize = cModRequired
+                    aDmodsToProcess(nDmodsToProcess).cModValue = cModValue
+                    aDmodsToProcess(nDmodsToProcess).cModFolder = cModLaunchPath
                     '
-                    aDmodsToProcess(nDmodsToProcess).cModTag1 = CStr(cModTag1)
-                    aDmodsToProcess(nDmodsToProcess).cModTag2 = CStr(cModTag2)
-                    aDmodsToProcess(nDmodsToProcess).cModTag3 = CStr(cModTag3)
-                    aDmodsToProcess(nDmodsToProcess).cModTag4 = CStr(cModTag4)
-                    aDmodsToProcess(nDmodsToProcess).cModTag5 = CStr(cModTag5)
+                    aDmodsToProcess(nDmodsToProcess).cModTag1 = cModTag1
+                    aDmodsToProcess(nDmodsToProcess).cModTag2 = cModTag2
+                    aDmodsToProcess(nDmodsToProcess).cModTag3 = cModTag3
+                    aDmodsToProcess(nDmodsToProcess).cModTag4 = cModTag4
+                    aDmodsToProcess(nDmodsToProcess).cModTag5 = cModTag5
                     '
                     aDmodsToProcess(nDmodsToProcess).lModMenuDone = False
                     aDmodsToProcess(nDmodsToProcess).lModMenuDone2 = False
@@ -2829,26 +2827,24 @@ L6:     ' write file
         Dim cSearchCritBig As String = ""
         Dim cSearchCritSmall As String = ""
         '
-        Dim cModOrder As Object = ""
-        Dim cModName As Object = ""
-        Dim cModComponent As Object = ""
-        Dim cModVersion As Object = ""
-        Dim cModInstallOrder As Object = ""
-        Dim cModMenuSlot As Object = ""
-        Dim cModValue As Object = ""
-        Dim cModFolder As Object = ""
-        Dim cModAction1 As Object = ""
-        Dim cModAction2 As Object = ""
-        Dim cModDisplay As Object = ""
-        Dim cModInstall As Object = ""
-        Dim cModLaunchPath As Object = ""
-        Dim cModRequired As Object = ""
-        Dim cModSize As Object = ""
-        Dim cModTag1 As Object = ""
-        Dim cModTag2 As Object = ""
-        Dim cModTag3 As Object = ""
-        Dim cModTag4 As Object = ""
-        Dim cModTag5 As Object = ""
+        Dim cModOrder As String = ""
+        Dim cModName As String = ""
+        Dim cModComponent As String = ""
+        Dim cModVersion As String = ""
+        Dim cModInstallOrder As String = ""
+        Dim cModMenuSlot As String = ""
+        Dim cModValue As String = ""
+        Dim cModAction1 As String = ""
+        Dim cModAction2 As String = ""
+        Dim cModDisplay As String = ""
+        Dim cModInstall As String = ""
+        Dim cModLaunchPath As String = ""
+        Dim cModRequired As String = ""
+        Dim cModTag1 As String = ""
+        Dim cModTag2 As String = ""
+        Dim cModTag3 As String = ""
+        Dim cModTag4 As String = ""
+        Dim cModTag5 As String = ""
         Dim cSection As String = ""
         '
         Dim cModMenuSlot2 As String = ""
@@ -2857,14 +2853,14 @@ L6:     ' write file
         ReDim aDmodsToInstall(nDmodsToInstall)
         ' section
         For NN As Integer = 1 To Dwl.SectionCount
-            cSection = Dwl.SectionName(NN).ToString
+            cSection = Dwl.SectionName(NN)
             If cSection = "[Downloads]" Then
                 GoTo NextSection
             End If
             ' item
             For mCount = 1 To Dwl.NumItems(NN)
-                cDwlKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN).ToString, mCount)
-                cDwlString = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(NN).ToString, cDwlKey, "")
+                cDwlKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN), mCount)
+                cDwlString = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(NN), cDwlKey, "")
                 If cDwlString = "" Then
                     Continue For
                 End If
@@ -2873,7 +2869,7 @@ L6:     ' write file
                 '
                 Select Case cSearchCritBig
                     Case "0031" ' install and re-write mnu2
-                        cModOrder = PrgGetItem(cSection, CStr(Mid(cDwlKey, 5, 4)), 2)
+                        cModOrder = PrgGetItem(cSection, Mid(cDwlKey, 5, 4), 2)
                         cModMenuSlot = ""
                         cModMenuSlot2 = ""
                         cModName = Mid(cSection, 2, Len(cSection) - 2)
@@ -2881,12 +2877,12 @@ L6:     ' write file
                         cModVersion = Mid(cDwlKey, 1, 4)
                         cModAction1 = cParseString(cDwlString, 1, "|")
                         cModAction2 = cParseString(cDwlString, 2, "|")
-                        cModInstallOrder = PrgGetItem(cSection, CStr(cModComponent), 3)
-                        cModDisplay = PrgGetItem(cSection, CStr(cModComponent), 4)
-                        cModInstall = PrgGetItem(cSection, CStr(cModComponent), 5)
-                        cModRequired = PrgGetItem(cSection, CStr(cModComponent), 6)
+                        cModInstallOrder = PrgGetItem(cSection, cModComponent, 3)
+                        cModDisplay = PrgGetItem(cSection, cModComponent, 4)
+                        cModInstall = PrgGetItem(cSection, cModComponent, 5)
+                        cModRequired = PrgGetItem(cSection, cModComponent, 6)
                         cModValue = cParseString(cDwlString, 5, "|")
-                        cModLaunchPath = PrgGetItem(cSection, CStr(cModComponent), 8)
+                        cModLaunchPath = PrgGetItem(cSection, cModComponent, 8)
                         '
                         cModTag1 = ""
                         cModTag2 = ""
@@ -2898,27 +2894,27 @@ L6:     ' write file
                             ReDim Preserve aDmodsToInstall(nDmodsToInstall)
                         End If
 
-                        aDmodsToInstall(nDmodsToInstall).cModOrder = CStr(cModOrder)
-                        aDmodsToInstall(nDmodsToInstall).cMenuSlot = CStr(cModMenuSlot)
-                        aDmodsToInstall(nDmodsToInstall).cMenuSlot2 = CStr(cModMenuSlot2)
+                        aDmodsToInstall(nDmodsToInstall).cModOrder = cModOrder
+                        aDmodsToInstall(nDmodsToInstall).cMenuSlot = cModMenuSlot
+                        aDmodsToInstall(nDmodsToInstall).cMenuSlot2 = cModMenuSlot2
 
-                        aDmodsToInstall(nDmodsToInstall).cModName = CStr(cModName)
-                        aDmodsToInstall(nDmodsToInstall).cModComponent = CStr(cModComponent)
-                        aDmodsToInstall(nDmodsToInstall).cModVersion = CStr(cModVersion)
-                        aDmodsToInstall(nDmodsToInstall).cModAction1 = CStr(cModAction1)
-                        aDmodsToInstall(nDmodsToInstall).cModAction2 = CStr(cModAction2)
-                        aDmodsToInstall(nDmodsToInstall).cModDisplay = CStr(cModInstallOrder)
-                        aDmodsToInstall(nDmodsToInstall).cModInstall = CStr(cModDisplay)
-                        aDmodsToInstall(nDmodsToInstall).cModRequired = CStr(cModInstall)
-                        aDmodsToInstall(nDmodsToInstall).cModSize = CStr(cModRequired)
-                        aDmodsToInstall(nDmodsToInstall).cModValue = CStr(cModValue)
-                        aDmodsToInstall(nDmodsToInstall).cModFolder = CStr(cModLaunchPath)
+                        aDmodsToInstall(nDmodsToInstall).cModName = cModName
+                        aDmodsToInstall(nDmodsToInstall).cModComponent = cModComponent
+                        aDmodsToInstall(nDmodsToInstall).cModVersion = cModVersion
+                        aDmodsToInstall(nDmodsToInstall).cModAction1 = cModAction1
+                        aDmodsToInstall(nDmodsToInstall).cModAction2 = cModAction2
+                        aDmodsToInstall(nDmodsToInstall).cModDisplay = cModInstallOrder
+                        aDmodsToInstall(nDmodsToInstall).cModInstall = cModDisplay
+                        aDmodsToInstall(nDmodsToInstall).cModRequired = cModInstall
+                        aDmodsToInstall(nDmodsToInstall).cModSize = cModRequired
+                        aDmodsToInstall(nDmodsToInstall).cModValue = cModValue
+                        aDmodsToInstall(nDmodsToInstall).cModFolder = cModLaunchPath
                         '
-                        aDmodsToInstall(nDmodsToInstall).cModTag1 = CStr(cModTag1)
-                        aDmodsToInstall(nDmodsToInstall).cModTag2 = CStr(cModTag2)
-                        aDmodsToInstall(nDmodsToInstall).cModTag3 = CStr(cModTag3)
-                        aDmodsToInstall(nDmodsToInstall).cModTag4 = CStr(cModTag4)
-                        aDmodsToInstall(nDmodsToInstall).cModTag5 = CStr(cModTag5)
+                        aDmodsToInstall(nDmodsToInstall).cModTag1 = cModTag1
+                        aDmodsToInstall(nDmodsToInstall).cModTag2 = cModTag2
+                        aDmodsToInstall(nDmodsToInstall).cModTag3 = cModTag3
+                        aDmodsToInstall(nDmodsToInstall).cModTag4 = cModTag4
+                        aDmodsToInstall(nDmodsToInstall).cModTag5 = cModTag5
                         '
                         aDmodsToInstall(nDmodsToInstall).lModMenuDone = False
                         aDmodsToInstall(nDmodsToInstall).lModMenuDone2 = False
@@ -3000,7 +2996,7 @@ NextSection:
 
         Select Case cMnu2Section
             Case ""
-            Case "{none}"
+            Case cNone
             Case Else
                 cDalretixMnu2.LoadIniFile(Mnu2)
                 Try
@@ -3021,7 +3017,7 @@ L0:
 
         cDalretixMnu2.LoadIniFile(Mnu2)
         If Trim(cValue) = "" Then
-            cValue = "{none}"
+            cValue = cNone
         End If
         ' writing to memory
         Try
@@ -3069,9 +3065,9 @@ L0:
         lIsOk = False
 
         For NN = 1 To Dwl.SectionCount
-            If UCase(Trim(Dwl.SectionName(NN).ToString())) = UCase(Trim(cModule)) Then
+            If UCase(Trim(Dwl.SectionName(NN))) = UCase(Trim(cModule)) Then
                 For mCount = 1 To Dwl.NumItems(NN)
-                    cString = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN).ToString, mCount)
+                    cString = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(NN), mCount)
                     If cString = "" Then
                         Continue For
                     End If
@@ -3101,7 +3097,7 @@ L0:
         Dim nn As Integer
         Dim cSection As String = ""
         For nn = 1 To Ini.SectionCount
-            If UCase(Trim(cModule)) = UCase(cDalretixIni.ReadFrom(Ini, Ini.SectionName(nn).ToString, "module", "")) Then
+            If UCase(Trim(cModule)) = UCase(cDalretixIni.ReadFrom(Ini, Ini.SectionName(nn), "module", "")) Then
                 cSection = Ini.SectionName(nn)
                 Exit For
             End If
@@ -3126,7 +3122,7 @@ L0:
         Try
             cTmp = cDalretixIni.ReadFrom(Ini, cMenuSlot, "launchpath", "")
             If cTmp = "" Then
-                cTmp = "{none}"
+                cTmp = cNone
             End If
         Catch ex As Exception
             cTmp = "*"
@@ -3265,7 +3261,7 @@ L0:
 
     Public Sub ShowLogin()
         Dim myPoint As Point
-        myPoint.X = frmMain.Left + 144
+        myPoint.X = frmMain.Left + nnLeft
         myPoint.Y = frmMain.Top + 313
         frmLogin.StartPosition = FormStartPosition.Manual
         frmLogin.Location = myPoint

@@ -348,10 +348,10 @@ Public Class frmDownload
 
                 If ex.Status = WebExceptionStatus.Timeout Then
                     cMessageHeader = "Downloading"
-                    cMessageText = "Timeout: " & ex.Message.ToString
+                    cMessageText = "Timeout: " & ex.Message
                 Else
                     cMessageHeader = "Downloading"
-                    cMessageText = "Error: " & ex.Message.ToString
+                    cMessageText = "Error: " & ex.Message
                 End If
 
                 ShowMessage(True)

@@ -30,7 +30,7 @@ Public Class frmInvest
     ' If the user presses ENTER, do the test
     ' ----------------------------------------------------------------------
     Private Sub frmInvestigate_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             ClickTest()
         End If
 
@@ -476,10 +476,10 @@ Public Class frmInvest
 
             If oExcept.Status = Net.WebExceptionStatus.Timeout Then
                 Helpers.cMessageHeader = "Downloading"
-                Helpers.cMessageText = "Timeout: " + oExcept.Message.ToString
+                Helpers.cMessageText = "Timeout: " + oExcept.Message
             Else
                 Helpers.cMessageHeader = "Downloading"
-                Helpers.cMessageText = "Error: " + oExcept.Message.ToString
+                Helpers.cMessageText = "Error: " + oExcept.Message
             End If
 
             Helpers.ShowMessage(True)

@@ -445,7 +445,7 @@ Partial Public Class frmMain
         ' A stored path of "{none}" or blank means there is no path yet, so the folder is hinted
         ' from Mnu2ReadLaunchPathGivenModule. lModified marks this path as a hint that has not
         ' been saved.
-        If ccLaunchPath = "{none}" OrElse ccLaunchPath = "" Then
+        If ccLaunchPath = cNone OrElse ccLaunchPath = "" Then
             'Two hints for a path
             'Read from the mnu file 
             txtModuleLaunchFolder.Text = Mnu2ReadLaunchPathGivenModule(ccModuleInfo.cModule)

@@ -26,12 +26,12 @@ Partial Public Class frmMain
         str = ""
         ' Sections and items are counted from 1 here, so the loops run 1 to count.
         For i = 1 To Ini.SectionCount
-            str = str & "SectionName " & i & ": " & Ini.SectionName(i).ToString & " - " & Ini.NumItems(i).ToString & vbCrLf
+            str = str & "SectionName " & i & ": " & Ini.SectionName(i) & " - " & Ini.NumItems(i).ToString & vbCrLf
             For j = 1 To Ini.NumItems(i)
-                itemname = cDalretixIni.ListItemKey(Ini, Ini.SectionName(i).ToString, j)
+                itemname = cDalretixIni.ListItemKey(Ini, Ini.SectionName(i), j)
                 ' A missing value reads back as "", and the trailing "*" shows where each value
                 ' ends.
-                sReturn = cDalretixIni.ReadFrom(Ini, Ini.SectionName(i).ToString, itemname, "")
+                sReturn = cDalretixIni.ReadFrom(Ini, Ini.SectionName(i), itemname, "")
                 str = str & "- " & itemname & " = " & sReturn & "* " & vbCrLf
             Next
         Next

@@ -43,13 +43,13 @@ Partial Public Class frmMain
         ' stamped with this customer.
         For mIndex = 1 To Dwl.NumItems(iFrom)
             ' Check if all download records refer to the correct customer account        
-            If Dwl.SectionName(iFrom).ToString = "[Downloads]" Then
-                cKeyRec = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(iFrom).ToString, mIndex)
+            If Dwl.SectionName(iFrom) = "[Downloads]" Then
+                cKeyRec = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(iFrom), mIndex)
                 If cKeyRec <> "" Then
                     ' Values in [Downloads] are stored with Encrypt and cSeedDefault (see the
                     ' stamping below), so the same seed must be used here or every comparison
                     ' fails.
-                    cKVal = Decrypt(cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(iFrom).ToString, cKeyRec), cSeedDefault)
+                    cKVal = Decrypt(cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(iFrom), cKeyRec), cSeedDefault)
                     Select Case cKeyRec
                         ' Keys other than Name and Code are ignored, and the first mismatch ends
                         ' the scan.

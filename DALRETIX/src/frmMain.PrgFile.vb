@@ -3,7 +3,7 @@ Imports MMDalretixLibrary.clsFileDirectory
 Imports MMDalretixLibrary.clsDateTime
 Imports System.IO
 Imports MMDalretixLibrary.clsMD5
-Imports DALRETIXEncryption.Encryption
+Imports DALRETIX.Encryption
 Imports System.Math
 Imports MMDalretixLibrary.clsDalretixLibraryShared
 Imports MMDalretixLibrary.clsLogFile
@@ -66,12 +66,12 @@ Partial Public Class frmMain
         ' Only the first section is checked. If it is not "[Modules]", no comparison runs and the
         ' update is allowed.
         For nItem = 1 To Prg.NumItems(nModule)
-            If Prg.SectionName(nModule).ToString = "[Modules]" Then
-                sDwlKey = cDalretixPrg.ListItemKey(Prg, Prg.SectionName(nModule).ToString, nItem)
+            If Prg.SectionName(nModule) = "[Modules]" Then
+                sDwlKey = cDalretixPrg.ListItemKey(Prg, Prg.SectionName(nModule), nItem)
                 If sDwlKey <> "" Then
                     ' Stored values are encrypted with cSeedDefault and must be decrypted before
                     ' comparing with LocCusInfo.
-                    sPrgValue = Decrypt(cDalretixPrg.ReadFrom(Prg, Prg.SectionName(nModule).ToString, sDwlKey, ""), cSeedDefault)
+                    sPrgValue = Decrypt(cDalretixPrg.ReadFrom(Prg, Prg.SectionName(nModule), sDwlKey, ""), cSeedDefault)
                     Select Case sDwlKey
                         Case "Name"
                             If sPrgValue = LocCusInfo.cusName Then

@@ -124,13 +124,13 @@ Partial Public Class frmMain
             ' first section for Name and Code to be compared. Other keys in that section are
             ' ignored, and the first mismatch ends the loop.
             For DmodTodo = 1 To Dwl.NumItems(aListNum)
-                If (Dwl.SectionName(aListNum).ToString = "[Downloads]") Then
-                    cKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(aListNum).ToString, DmodTodo)
+                If (Dwl.SectionName(aListNum) = "[Downloads]") Then
+                    cKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(aListNum), DmodTodo)
                     If (cKey <> "") Then
                         ' Values in [Downloads] are decrypted with cSeedDefault before they are
                         ' compared. Values in the module sections further down are read as they
                         ' are, with no decryption.
-                        cValue = Encryption.Decrypt(cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(aListNum).ToString, cKey, ""), cSeedDefault)
+                        cValue = Encryption.Decrypt(cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(aListNum), cKey, ""), cSeedDefault)
                         Select Case cKey
                             Case "Name"
                                 If (cValue <> LocCusInfo.cusName) Then
@@ -157,14 +157,14 @@ Partial Public Class frmMain
                     For DmodTodo = 1 To Dwl.NumItems(aListNum)
                         ' [Downloads] carries only the customer identity checked above, so it adds
                         ' nothing to the list here.
-                        If (Dwl.SectionName(aListNum).ToString = "[Downloads]") Then
+                        If (Dwl.SectionName(aListNum) = "[Downloads]") Then
                         Else
-                            cKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(aListNum).ToString, DmodTodo)
+                            cKey = cDalretixDwl.ListItemKey(Dwl, Dwl.SectionName(aListNum), DmodTodo)
 
                             ' An item with no key is skipped, so it can neither add an entry nor
                             ' change the values kept from the previous key.
                             If (cKey <> "") Then
-                                cValue = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(aListNum).ToString, cKey, "")
+                                cValue = cDalretixDwl.ReadFrom(Dwl, Dwl.SectionName(aListNum), cKey, "")
                                 ' The key is split by position. Characters 1 to 4 go to sType, and
                                 ' characters 5 to 8 give the component, which selects one of the
                                 ' Case branches below. For a key "abcd_exe", sType is "abcd" and
@@ -201,7 +201,7 @@ Partial Public Class frmMain
                                     ' Section names come back with their brackets, as in
                                     ' "[Downloads]", so the licence's module name is wrapped the
                                     ' same way before comparing.
-                                    If (SrvModule = Dwl.SectionName(aListNum).ToString) Then
+                                    If (SrvModule = Dwl.SectionName(aListNum)) Then
                                         sDwlModName = aSrvLicense(x).cModule
                                         sMenuSlot = aSrvLicense(x).cMenu
                                         sSrvVersion = aSrvLicense(x).cVersion
@@ -224,7 +224,7 @@ Partial Public Class frmMain
                                     ' its own entry. A module listed more than once in aCusDmods
                                     ' therefore yields more than one entry for the same key.
                                     For ListItem = LBound(aCusDmods) To UBound(aCusDmods)
-                                        If ("[" & aCusDmods(ListItem).cModule & "]" = Dwl.SectionName(aListNum).ToString) Then
+                                        If ("[" & aCusDmods(ListItem).cModule & "]" = Dwl.SectionName(aListNum)) Then
 
                                             Select Case sComponent
                                                 Case "_mod"
@@ -511,7 +511,7 @@ Partial Public Class frmMain
                                         ' This pass runs after the customer records. A module
                                         ' found in both aCusDmods and aDmods therefore gets one
                                         ' entry from each, customer entry first.
-                                        If ("[" & aDmods(ListItem).cModule & "]" = Dwl.SectionName(aListNum).ToString) Then
+                                        If ("[" & aDmods(ListItem).cModule & "]" = Dwl.SectionName(aListNum)) Then
 
                                             ' If it is from the server, set the next value, otherwise set the current folder that we've got
                                             Select Case sComponent

@@ -393,9 +393,9 @@ Partial Public Class frmMain
                     sPubDate = aServerMenuInfo(x).cPubDate
                     sMstatus = "active"
                     sAstatus = aServerMenuInfo(x).cAppStatus
-                    sIssues = "{none}"
-                    sSpares = "{none}|{none}|{none}"
-                    sAppPath = "{none}"
+                    sIssues = cNone
+                    sSpares = cNone & "|" & cNone & "|" & cNone
+                    sAppPath = cNone
                     sLchPath = aServerMenuInfo(x).cLaunchPath
                     sExecutable = aServerMenuInfo(x).cExecutable
                     ' Each field is stored as code|timestamp|value. For example, code 12 and value
