@@ -32,9 +32,9 @@ Public Class frmSecurity
         P.RedirectStandardOutput = True
         Me.Cursor = Cursors.WaitCursor
         Try
-            Using Pp As Process = Process.Start(P)
-                txtSecurityResult.Text = Pp.StandardOutput.ReadToEnd()
-                Pp.WaitForExit()
+            Using pCaspol As Process = Process.Start(P)
+                txtSecurityResult.Text = pCaspol.StandardOutput.ReadToEnd()
+                pCaspol.WaitForExit()
             End Using
         Catch ex As Exception
             txtSecurityResult.Text = "caspol could not be started: " & ex.Message
